@@ -321,7 +321,7 @@ Public Class FrmBaseInfSet1
         sTitle = ""
         sFileExt = C_FILEEXT
         sFilter = C_FILTER
-        DoOpenDialogFile = KSPShowOpenDialog(sPath, sTitle, sFileExt, sFilter)
+        DoOpenDialogFile = DoShowOpenDialog(sPath, sTitle, sFileExt, sFilter)
         System.Environment.CurrentDirectory = CurPath
         ' An empty result means nothing was chosen, and "" is returned.
         If DoOpenDialogFile.Length < 1 Then

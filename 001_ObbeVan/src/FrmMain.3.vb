@@ -160,6 +160,12 @@ Partial Public Class FrmMain
 
     End Sub
 
+    Private Sub DoLoadMainPicture_SADAKO()
+
+        picBack.BackgroundImage = My.Resources.DEMACON_NEW1
+
+    End Sub
+
     Private Sub DoLoadMainPicture_GALTAREN()
 
         picBack.BackgroundImage = My.Resources.DEMACON_NEW2

@@ -162,7 +162,7 @@ Public Class FrmSetMultiGRPInf
         ' Load sets the flag, so the form is centred again on its first activation only.
         If Loc_FirstTime = 0 Then Exit Sub
         Loc_FirstTime = 0
-        Call KSPCenterForm(Me)
+        Call DoCenterForm(Me)
 
     End Sub
 
@@ -170,7 +170,7 @@ Public Class FrmSetMultiGRPInf
         Loc_FirstTime = 1
         Loc_UpdatedFlag = 0
         '画面を中央に表示
-        Call KSPCenterForm(Me)
+        Call DoCenterForm(Me)
         Loc_CurrentFolderNo = G_CurrentFolderNo
         Loc_FolderNo = 1
         Loc_IPADR = G_FolderIPADR(Loc_FolderNo)

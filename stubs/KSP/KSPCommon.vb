@@ -1,0 +1,34 @@
+' Stand-in for the author's shared KSP utility library (not in the repository): the members
+' that both programs call, written from their callers. Compiled into PlayWav and ObbeVan.
+Module KSPCommon
+
+    ' The folder of the running program, without a trailing separator.
+    Public Function KSPMyAppDir() As String
+        Return System.AppDomain.CurrentDomain.BaseDirectory.TrimEnd("\"c, "/"c)
+    End Function
+
+    ' 0: the file exists, 1: it does not.
+    Public Function KSPFileIsExist(ByVal sFullPath As String) As Integer
+        If sFullPath Is Nothing OrElse sFullPath.Length < 1 Then Return 1
+        Return If(System.IO.File.Exists(sFullPath), 0, 1)
+    End Function
+
+    Public Function KSPGetCurrentDir() As String
+        Return System.Environment.CurrentDirectory
+    End Function
+
+    Public Sub KSPSetCurrentDir(ByVal sDir As String)
+        If sDir Is Nothing OrElse sDir.Length < 1 Then Exit Sub
+        System.Environment.CurrentDirectory = sDir
+    End Sub
+
+    ' Negative when another process of this program is already running.
+    Public Function KSPCheckDuplicateRun() As Integer
+        Dim Me1 As Process = Process.GetCurrentProcess()
+        For Each p As Process In Process.GetProcessesByName(Me1.ProcessName)
+            If p.Id <> Me1.Id Then Return -1
+        Next
+        Return 0
+    End Function
+
+End Module
