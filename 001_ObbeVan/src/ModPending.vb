@@ -170,6 +170,9 @@ Module ModBeLinksProtocol
     End Function
     Public Sub DoClearQueueBeLinksMDD()
     End Sub
+    ' Puts a request into the queue that FrmMain's send timer drains (the call dialogs use).
+    Public Sub DoSetQueueBeLinksCMDREQ(ByVal sCmd As String)
+    End Sub
     Public Sub DoMakeCNTable()
     End Sub
     Public Sub DoMakeCNTable2()
@@ -200,11 +203,6 @@ Module ModMEWTOCOL
 End Module
 
 ' ===== Issue: Alarms: PC alarm check, sound, UDP notice, alarm mail, and the alarm and mail dialogs =====
-Module ModProcess
-    Public Sub DoExecProc5MULTI(ByVal sExeName As String, ByVal sArgs As String)
-    End Sub
-End Module
-
 Module ModAlarmCheck
     Public Class clsAlarmCheck
         Public Sub DoAlarmCheck_Init()
