@@ -101,4 +101,34 @@ Public Class DataViewTests
             File.Delete(sCsv)
         End Try
     End Sub
+    ' 履歴: each of the four menus' job numbers shows its own file newest first with its title; an
+    ' empty or missing file gives an empty list.
+    <Fact>
+    Public Sub Histories_EachJobShowsItsFileNewestFirst_EmptyOrMissingShowsNothing()
+        Dim sDir As String = DoRetPath_DMDRIREKI().Replace("\"c, "/"c)
+        Directory.CreateDirectory(sDir)
+        Dim Jobs = {("DMDRIREKI.TXT", "デマンド警報履歴"), ("COMRIREKI.TXT", "通信エラー履歴"), ("UPDRIREKI.TXT", "変更設定履歴"), ("PWRRIREKI.TXT", "電源履歴")}
+        For j As Integer = 0 To 2
+            File.WriteAllLines(sDir & Jobs(j).Item1, {"2024/07/01 10:00 " & Jobs(j).Item2, "2024/07/02 11:00 " & Jobs(j).Item2}, Text.Encoding.GetEncoding("shift_jis"))
+        Next
+        File.WriteAllText(sDir & Jobs(3).Item1, "")
+        For j As Integer = 0 To 3
+            G_IF_RIREKIJobNo = {GC_IF_RIREKI_JOB1, GC_IF_RIREKI_JOB2, GC_IF_RIREKI_JOB3, GC_IF_RIREKI_JOB4}(j)
+            Using frm As New FrmRireki
+                frm.Show()
+                Assert.Equal(Jobs(j).Item2, frm.lblTitle.Text)
+                If j < 3 Then
+                    Assert.Equal({"2024/07/02 11:00 " & Jobs(j).Item2, "2024/07/01 10:00 " & Jobs(j).Item2}, frm.lstRireki.Items.Cast(Of String)())
+                Else
+                    Assert.Empty(frm.lstRireki.Items)
+                End If
+            End Using
+        Next
+        File.Delete(sDir & Jobs(0).Item1)
+        G_IF_RIREKIJobNo = GC_IF_RIREKI_JOB1
+        Using frm As New FrmRireki
+            frm.Show()
+            Assert.Empty(frm.lstRireki.Items)
+        End Using
+    End Sub
 End Class
