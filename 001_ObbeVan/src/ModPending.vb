@@ -243,15 +243,6 @@ Module ModAlarmCheck
     End Sub
 End Module
 
-' ===== Issue: Data acquisition from the controller: demand, eco and temperature data, daily and monthly automatic reads =====
-Module ModBeLinksFileECO
-    Public G_BeLinksFileBuf(100) As String
-    Public G_BeLinksFileBufCnt As Integer
-    Public Function DoMakeBeLinksFileFullPathDMD4Write(ByVal intYear As Integer, ByVal intMonth As Integer) As String
-        Return ""
-    End Function
-End Module
-
 ' ===== Pending forms, each under its issue =====
 ' Issue: The controller over RS-232C, and the link settings dialogs
 Public Class FrmCommSelect : Inherits System.Windows.Forms.Form : End Class

@@ -1,0 +1,94 @@
+Option Explicit On
+Module ModBeLinksFileECO
+    '====================================================================================================
+    'BeLinksファイルのECO(エコ)・DMD(デマンド)・RIREKI(履歴)関連処理モジュール
+    '
+    '  ファイルはすべて shift_jis、1行ずつ改行(CRLF)、空行なし。
+    '
+    '  [ECO] 日毎・CH毎の電力量ファイル（TEMPと同じ49行の形。DoTempCheckDataFile(2, …)でチェックできる）
+    '    "(PARENTFOLDER)\(GRP01)\(EC1)\Y(YYYY)\DAY\CH(NN)\m(MM)d(DD).TXT"
+    '    1行目      "YY/MM/DD"                                     (8文字)
+    '    2〜49行目  "CC<TAB>hh:mm<TAB>aaaa<TAB>bbbb<TAB>cccc<TAB>dddd" (28文字、48行＝30分毎)
+    '               CC=CH番号(2桁)  hh:mm=30分枠の開始(00:00〜23:30)
+    '               aaaa〜dddd=その30分枠の +00分/+07分/+15分/+22分 からの7.5分間の電力量(0.01kWh単位)
+    '               30分枠の電力量[kWh] = (aaaa+bbbb+cccc+dddd) / 100
+    '  [TEMP] 温度ファイル（ModBeLinksFileTEMP、EC3フォルダ）も同じ形。CC=温度子機番号、
+    '               aaaa〜dddd=+00/+07/+15/+22分の温度 (値-1000)/10 ℃、0000=計測なし
+    '
+    '  [DMD] 月毎のデマンドファイル（CHは20固定＝20行）
+    '    "(PARENTFOLDER)\(ECDMLOG)\Y(YYYY)\m(MM).TXT"
+    '    各行 "cccc" & "eeeeeeee" & "vvvvvv" & "dd" & "cccc"  (24文字)
+    '               cccc=CH番号(4桁、行の先頭と末尾に同じ値)  eeeeeeee=その月の電力量(kWh)
+    '               vvvvvv=その月の最大デマンド(0.1kW単位)      dd=最大デマンドの日
+    '
+    '  [RIREKI] 親機の履歴４種（DoRetPath_*RIREKI のフォルダ、古い順に1行1件）
+    '    GC_IF_RIREKI_JOB1 デマンド警報履歴 DMDRIREKI.TXT / JOB2 通信エラー履歴 COMRIREKI.TXT
+    '    JOB3 変更設定履歴 UPDRIREKI.TXT   / JOB4 電源履歴 PWRRIREKI.TXT
+    '    各行 "YYYY/MM/DD hh:mm:ss<TAB>kk<TAB>詳細"
+    '         kk: A1=注意 A2=警戒 A3=限界 A0=警報解除 (詳細=デマンド値 "0123.4" kW)
+    '             E1=子機通信エラー E0=復旧 (詳細=子機番号 "03")
+    '             U1=設定変更 (詳細=変更した設定の名前)
+    '             P1=電源ON P0=電源OFF (詳細なし)
+    '
+    '  [親機への要求] DoSetQueueBeLinksCMDREQ で送る（STX/ETXはDoSendBeOneCommandが付ける）
+    '    "E101GL" & 種別(1:ECO 3:TEMP) & CH(2桁) & YYYYMMDD   日毎ファイル
+    '    "GTMD" & YYYYMM                                       月毎デマンドファイル
+    '    "GTRK" & 履歴番号(1〜4 = GC_IF_RIREKI_JOB1〜4)          履歴ファイル
+    '  [親機の応答] 1行ごとに1フレーム
+    '    "#FD#" & ファイルの1行   "#FE#" & 行数(4桁)＝終了   "#FN#"＝データ無し
+    '    DoAnalyzeCmd が DoSetBeLinksFileBufByReply に渡し、G_BeLinksFileBuf(1〜)に溜める
+    '====================================================================================================
+
+    Public Const GC_BELINKSFILE_BUFMAX As Integer = 1000
+    Public G_BeLinksFileBuf(GC_BELINKSFILE_BUFMAX) As String    '1行目=添字1
+    Public G_BeLinksFileBufCnt As Integer
+    Public G_BeLinksFileRecvSts As Integer  '0:受信中 1:受信終了 -1:データ無し
+
+    Public Const GC_BELINKSFILE_KIND_ECO As Integer = 1
+    Public Const GC_BELINKSFILE_KIND_TEMP As Integer = 3
+
+    Private Const C_RECV_TIMEOUT_MS As Integer = 10000  '応答が止まってからの待ち時間
+
+    Public Function DoMakeBeLinksFileFullPathECO(ByVal intYear As Integer, ByVal intMonth As Integer, _
+                                                 ByVal intDay As Integer, ByVal intCHNo As Integer) As String
+        If intYear < 2000 Or intMonth < 1 Or intMonth > 12 Or intDay < 1 Or intDay > 31 Then
+            Return ""
+        End If
+        Return DoRetParentPath() & "\" & G_BeLinksFileECO_ParentSubFolder & "\" & G_BeLinksFileECO_ParentSubFolder2 _
+             & "\Y" & intYear.ToString("0000") & "\DAY\CH" & intCHNo.ToString("00") _
+             & "\m" & intMonth.ToString("00") & "d" & intDay.ToString("00") & ".TXT"
+    End Function
+
+    Public Function DoMakeBeLinksFileFullPathECO4Write(ByVal intYear As Integer, ByVal intMonth As Integer, _
+                                                       ByVal intDay As Integer, ByVal intCHNo As Integer) As String
+        Dim sMyfullpath As String = DoMakeBeLinksFileFullPathECO(intYear, intMonth, intDay, intCHNo)
+        KSPDoMakeCascadeDir2MakeFile2(sMyfullpath)   ' サブフォルダを再帰的に作成
+        Return sMyfullpath
+    End Function
+
+    Public Function DoMakeBeLinksFileFullPathDMD(ByVal intYear As Integer, ByVal intMonth As Integer) As String
+        Return DoRetParentPath() & "\" & G_BeLinksFileDMD_ParentSubFolder _
+             & "\Y" & intYear.ToString("0000") & "\m" & intMonth.ToString("00") & ".TXT"
+    End Function
+
+    Public Function DoMakeBeLinksFileFullPathDMD4Write(ByVal intYear As Integer, ByVal intMonth As Integer) As String
+        Dim sMyfullpath As String = DoMakeBeLinksFileFullPathDMD(intYear, intMonth)
+        KSPDoMakeCascadeDir2MakeFile2(sMyfullpath)   ' サブフォルダを再帰的に作成
+        Return sMyfullpath
+    End Function
+
+    ' 履歴番号(GC_IF_RIREKI_JOB1〜4)の履歴ファイル
+    Public Function DoMakeBeLinksFileFullPathRIREKI(ByVal intJobNo As Integer) As String
+        Select Case intJobNo
+            Case GC_IF_RIREKI_JOB1
+                Return DoRetPath_DMDRIREKI() & "DMDRIREKI.TXT"
+            Case GC_IF_RIREKI_JOB2
+                Return DoRetPath_COMRIREKI() & "COMRIREKI.TXT"
+            Case GC_IF_RIREKI_JOB3
+                Return DoRetPath_UPDRIREKI() & "UPDRIREKI.TXT"
+            Case Else
+                Return DoRetPath_PWRRIREKI() & "PWRRIREKI.TXT"
+        End Select
+    End Function
+
+End Module
