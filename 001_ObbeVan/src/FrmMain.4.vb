@@ -602,6 +602,13 @@ Partial Public Class FrmMain
         'イベントファイルが使用されたときは読み込む
         Call DoReadEventInf1()
 
+        '前月データ自動取得（今月まだ実行していない場合）
+        If G_LastMonthAutoRecv <> 0 And KSPToday2YYYYMM() <> G_LastMonthExecYYYYMM Then
+            Call DoConfirmAutoDataRead_MonthlyDemand()
+            Call DoConfirmAutoDataRead_MonthlyEco()
+            Call DoSaveEventInf1_LastMonth()
+        End If
+
         '自動月次メール
         Call DoExecAutoMonthlyMail()
 

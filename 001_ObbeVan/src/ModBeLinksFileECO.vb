@@ -59,13 +59,6 @@ Module ModBeLinksFileECO
              & "\m" & intMonth.ToString("00") & "d" & intDay.ToString("00") & ".TXT"
     End Function
 
-    Public Function DoMakeBeLinksFileFullPathECO4Write(ByVal intYear As Integer, ByVal intMonth As Integer, _
-                                                       ByVal intDay As Integer, ByVal intCHNo As Integer) As String
-        Dim sMyfullpath As String = DoMakeBeLinksFileFullPathECO(intYear, intMonth, intDay, intCHNo)
-        KSPDoMakeCascadeDir2MakeFile2(sMyfullpath)   ' サブフォルダを再帰的に作成
-        Return sMyfullpath
-    End Function
-
     Public Function DoMakeBeLinksFileFullPathDMD(ByVal intYear As Integer, ByVal intMonth As Integer) As String
         Return DoRetParentPath() & "\" & G_BeLinksFileDMD_ParentSubFolder _
              & "\Y" & intYear.ToString("0000") & "\m" & intMonth.ToString("00") & ".TXT"
@@ -88,6 +81,78 @@ Module ModBeLinksFileECO
                 Return DoRetPath_UPDRIREKI() & "UPDRIREKI.TXT"
             Case Else
                 Return DoRetPath_PWRRIREKI() & "PWRRIREKI.TXT"
+        End Select
+    End Function
+
+    ' 親機の応答1フレームをバッファに溜める（DoAnalyzeCmdから。ファイルの応答でなければFalse）
+    Public Function DoSetBeLinksFileBufByReply(ByVal sReply As String) As Boolean
+        Select Case Left(sReply, 4)
+            Case "#FD#"
+                If G_BeLinksFileBufCnt < GC_BELINKSFILE_BUFMAX Then
+                    G_BeLinksFileBufCnt += 1
+                    G_BeLinksFileBuf(G_BeLinksFileBufCnt) = Mid(sReply, 5)
+                End If
+            Case "#FE#"
+                G_BeLinksFileRecvSts = If(Val(Mid(sReply, 5)) = G_BeLinksFileBufCnt, 1, -2)
+            Case "#FN#"
+                G_BeLinksFileRecvSts = -1
+            Case Else
+                Return False
+        End Select
+        Return True
+    End Function
+
+    '************************************************************************************************
+    '	機能			: 親機にファイルを要求し、応答の終わりまで待って書き込む
+    '	返り値			: 1=書込済 -1=データ無し 0=応答無し -2=行数不一致 -3=書込失敗
+    '	備考			: 応答が C_RECV_TIMEOUT_MS 止まると応答無し。待つ間も画面とタイマーは動く
+    '************************************************************************************************
+    Public Function DoRecvBeLinksFile(ByVal sCmd As String, ByVal sFullPath As String) As Integer
+        G_BeLinksFileBufCnt = 0
+        G_BeLinksFileRecvSts = 0
+        DoSetQueueBeLinksCMDREQ(sCmd)
+
+        Dim intCnt As Integer = -1
+        Dim swWait As New Stopwatch
+        Do While G_BeLinksFileRecvSts = 0 And swWait.ElapsedMilliseconds < C_RECV_TIMEOUT_MS
+            If intCnt <> G_BeLinksFileBufCnt Then
+                intCnt = G_BeLinksFileBufCnt
+                swWait.Restart()
+            End If
+            Application.DoEvents()
+            KSPSleep(10)
+        Loop
+        If G_BeLinksFileRecvSts <> 1 Then
+            Return G_BeLinksFileRecvSts
+        End If
+
+        Try
+            KSPDoMakeCascadeDir2MakeFile2(sFullPath)
+            Using oWriter As New IO.StreamWriter(sFullPath, False, G_encSjis)
+                oWriter.NewLine = vbCrLf
+                For ii As Integer = 1 To G_BeLinksFileBufCnt
+                    oWriter.WriteLine(G_BeLinksFileBuf(ii))
+                Next
+            End Using
+        Catch ex As Exception
+            KSPWrite_Logging(G_MyLOGLevelNow, 2, "ERR:ModBeLinksFileECO.DoRecvBeLinksFile:" & ex.Message)
+            Return -3
+        End Try
+        Return 1
+    End Function
+
+    Public Function DoRetRecvBeLinksFileMsg(ByVal intRtn As Integer) As String
+        Select Case intRtn
+            Case 1
+                Return "取得しました"
+            Case -1
+                Return "データがありません"
+            Case -2
+                Return "受信データが欠けています"
+            Case -3
+                Return "ファイルを書き込めません"
+            Case Else
+                Return "親機から応答がありません"
         End Select
     End Function
 

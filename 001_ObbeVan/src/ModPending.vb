@@ -275,10 +275,6 @@ Public Class FrmKISETUBETUTimeSet : Inherits System.Windows.Forms.Form : End Cla
 Public Class FrmKISETUBETUTimeSetSimple : Inherits System.Windows.Forms.Form : End Class
 Public Class FrmKISETUBETUControl : Inherits System.Windows.Forms.Form : End Class
 Public Class FrmKISETUBETUControlSimple : Inherits System.Windows.Forms.Form : End Class
-' Issue: Data acquisition from the controller: demand, eco and temperature data, daily and monthly automatic reads
-Public Class FrmDemandRead : Inherits System.Windows.Forms.Form : End Class
-Public Class FrmEcoRead : Inherits System.Windows.Forms.Form : End Class
-Public Class FrmTempRead : Inherits System.Windows.Forms.Form : End Class
 ' Issue: Raw data and history display, CSV export
 Public Class FrmCalenderSelectDMD : Inherits System.Windows.Forms.Form : End Class
 Public Class FrmCalenderSelect : Inherits System.Windows.Forms.Form : End Class
