@@ -65,9 +65,9 @@ Public Class FrmDemandRead
 
         For ii As Integer = 0 To sName.Length - 1
             If ii = 0 Then
-                intRtn = DoRecvBeLinksFile("GTMD" & Loc_Month.ToString("yyyyMM"), DoMakeBeLinksFileFullPathDMD4Write(Loc_Month.Year, Loc_Month.Month))
+                intRtn = DoRecvBeLinksFile("GTMD," & Loc_Month.ToString("yyyyMM"), DoMakeBeLinksFileFullPathDMD4Write(Loc_Month.Year, Loc_Month.Month))
             Else
-                intRtn = DoRecvBeLinksFile("GTRK" & intJob(ii).ToString, DoMakeBeLinksFileFullPathRIREKI(intJob(ii)))
+                intRtn = DoRecvBeLinksFile("GTRK," & intJob(ii).ToString, DoMakeBeLinksFileFullPathRIREKI(intJob(ii)))
             End If
             lstResult.Items.Add(sName(ii) & " " & DoRetRecvBeLinksFileMsg(intRtn))
             prgRead.Value += 1

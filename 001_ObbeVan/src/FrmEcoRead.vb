@@ -102,7 +102,7 @@ Public Class FrmEcoRead
                     intCnt(1) += 1
                     lstResult.Items.Add(sName & "既存のためスキップ")
                 Else
-                    intRtn = DoRecvBeLinksFile("E101GL" & Loc_Kind.ToString & intCH.ToString("00") & dt.ToString("yyyyMMdd"), sPath)
+                    intRtn = DoRecvBeLinksFile("E101GL," & Loc_Kind & "," & intCH.ToString("00") & "," & dt.ToString("yyyyMMdd"), sPath)
                     intCnt(If(intRtn = 1, 0, If(intRtn = -1, 2, 3))) += 1
                     lstResult.Items.Add(sName & DoRetRecvBeLinksFileMsg(intRtn))
                     If intCnt(3) > 0 Then

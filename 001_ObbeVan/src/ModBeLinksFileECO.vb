@@ -30,12 +30,12 @@ Module ModBeLinksFileECO
     '             U1=設定変更 (詳細=変更した設定の名前)
     '             P1=電源ON P0=電源OFF (詳細なし)
     '
-    '  [親機への要求] DoSetQueueBeLinksCMDREQ で送る（STX/ETXはDoSendBeOneCommandが付ける）
-    '    "E101GL" & 種別(1:ECO 3:TEMP) & CH(2桁) & YYYYMMDD   日毎ファイル
-    '    "GTMD" & YYYYMM                                       月毎デマンドファイル
-    '    "GTRK" & 履歴番号(1〜4 = GC_IF_RIREKI_JOB1〜4)          履歴ファイル
-    '  [親機の応答] 1行ごとに1フレーム
-    '    "#FD#" & ファイルの1行   "#FE#" & 行数(4桁)＝終了   "#FN#"＝データ無し
+    '  [親機への要求] DoSetQueueBeLinksCMDREQ で送る（伝文の形は ModBeLinksProtocol: STX + 名前,項目... + ETX）
+    '    "E101GL,種別,CH,YYYYMMDD"  日毎ファイル  種別 1=ECO(EC1) 3=TEMP(EC3)、CH 2桁（温度は温度子機番号）
+    '    "GTMD,YYYYMM"              月毎デマンドファイル
+    '    "GTRK,n"                   履歴ファイル  n = GC_IF_RIREKI_JOB1〜4
+    '  [親機の応答] ファイル1行ごとに1伝文、最後に終了（行にカンマは入らない）
+    '    "FD,ファイルの1行"   "FE,行数"＝終了   "FN,名前"＝データ無し（未来の日、無いCHなど）
     '    DoAnalyzeCmd が DoSetBeLinksFileBufByReply に渡し、G_BeLinksFileBuf(1〜)に溜める
     '====================================================================================================
 
@@ -47,7 +47,8 @@ Module ModBeLinksFileECO
     Public Const GC_BELINKSFILE_KIND_ECO As Integer = 1
     Public Const GC_BELINKSFILE_KIND_TEMP As Integer = 3
 
-    Private Const C_RECV_TIMEOUT_MS As Integer = 10000  '応答が止まってからの待ち時間
+    Private Const C_RECV_GAP_MS As Integer = 1000       '伝文の間があいたとみなす時間
+    Private Const C_RECV_TIMEOUT_MS As Integer = 60000  '送れないまま・応答が止まったままの上限
 
     Public Function DoMakeBeLinksFileFullPathECO(ByVal intYear As Integer, ByVal intMonth As Integer, _
                                                  ByVal intDay As Integer, ByVal intCHNo As Integer) As String
@@ -84,28 +85,27 @@ Module ModBeLinksFileECO
         End Select
     End Function
 
-    ' 親機の応答1フレームをバッファに溜める（DoAnalyzeCmdから。ファイルの応答でなければFalse）
-    Public Function DoSetBeLinksFileBufByReply(ByVal sReply As String) As Boolean
-        Select Case Left(sReply, 4)
-            Case "#FD#"
+    ' 親機の応答 FD/FE/FN をバッファに溜める（DoAnalyzeCmdから）
+    Public Sub DoSetBeLinksFileBufByReply(ByVal sReply As String)
+        Dim sData As String = Mid(sReply, 4)    '名前とカンマの後
+        Select Case Left(sReply, 2)
+            Case "FD"
                 If G_BeLinksFileBufCnt < GC_BELINKSFILE_BUFMAX Then
                     G_BeLinksFileBufCnt += 1
-                    G_BeLinksFileBuf(G_BeLinksFileBufCnt) = Mid(sReply, 5)
+                    G_BeLinksFileBuf(G_BeLinksFileBufCnt) = sData
                 End If
-            Case "#FE#"
-                G_BeLinksFileRecvSts = If(Val(Mid(sReply, 5)) = G_BeLinksFileBufCnt, 1, -2)
-            Case "#FN#"
+            Case "FE"
+                G_BeLinksFileRecvSts = If(Val(sData) = G_BeLinksFileBufCnt, 1, -2)
+            Case "FN"
                 G_BeLinksFileRecvSts = -1
-            Case Else
-                Return False
         End Select
-        Return True
-    End Function
+    End Sub
 
     '************************************************************************************************
     '	機能			: 親機にファイルを要求し、応答の終わりまで待って書き込む
     '	返り値			: 1=書込済 -1=データ無し 0=応答無し -2=行数不一致 -3=書込失敗
-    '	備考			: 応答が C_RECV_TIMEOUT_MS 止まると応答無し。待つ間も画面とタイマーは動く
+    '	備考			: 送信後、応答タイムアウト(E101GLは長い)が切れ C_RECV_GAP_MS 応答が無ければ応答無し。
+    '                     待つ間も画面とタイマー（送信・受信）は動く
     '************************************************************************************************
     Public Function DoRecvBeLinksFile(ByVal sCmd As String, ByVal sFullPath As String) As Integer
         G_BeLinksFileBufCnt = 0
@@ -118,6 +118,10 @@ Module ModBeLinksFileECO
             If intCnt <> G_BeLinksFileBufCnt Then
                 intCnt = G_BeLinksFileBufCnt
                 swWait.Restart()
+            End If
+            If swWait.ElapsedMilliseconds > C_RECV_GAP_MS And DoRetQueueCntBeLinksCMDREQ() = 0 _
+               And G_ProtocolResult.DoGetBeLinksTimeOut() = 0 Then
+                Exit Do     '送信済みでタイムアウトが切れた
             End If
             Application.DoEvents()
             KSPSleep(10)
