@@ -190,6 +190,8 @@ Module ModBeLinksProtocol
                 G_KoKiTotal = Val(G_DMWatchS.strTTL) / 10
             Case "NAK"
                 KSPWrite_Logging(G_MyLOGLevelNow, 2, "ERR:ModBeLinksProtocol.DoAnalyzeCmd:" & sReply)
+            Case "FD", "FE", "FN"   'データ取得のファイル応答 (ModBeLinksFileECO)
+                DoSetBeLinksFileBufByReply(sReply)
         End Select
         Return f(0)
     End Function

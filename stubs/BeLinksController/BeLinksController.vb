@@ -125,6 +125,8 @@ Module ModController
                     sRep &= "," & (t * 10).ToString("0")
                 Next
                 reps.Add(sRep)
+            Case "E101GL", "GTMD", "GTRK"   '蓄積データ (ControllerData.vb)
+                DoAnswerData(f, DoNow(), Loc_Load, Loc_NumAC, reps)
             Case "SIMLOAD"      'この代替品だけのコマンド: 模擬負荷(kW)を変える
                 Loc_Load = Val(f(1))
                 reps.Add(DoKeep(f(0), sReq))
