@@ -94,6 +94,7 @@ Partial Class FrmDemandRead
         '
         'lstResult
         '
+        Me.lstResult.BackColor = System.Drawing.Color.White
         Me.lstResult.Font = New System.Drawing.Font("ＭＳ ゴシック", 11.25!)
         Me.lstResult.Location = New System.Drawing.Point(11, 88)
         Me.lstResult.Name = "lstResult"

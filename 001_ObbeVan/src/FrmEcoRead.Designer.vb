@@ -164,6 +164,7 @@ Partial Class FrmEcoRead
         '
         'lstResult
         '
+        Me.lstResult.BackColor = System.Drawing.Color.White
         Me.lstResult.Font = New System.Drawing.Font("ＭＳ ゴシック", 11.25!)
         Me.lstResult.Location = New System.Drawing.Point(11, 128)
         Me.lstResult.Name = "lstResult"

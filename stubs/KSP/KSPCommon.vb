@@ -10,7 +10,7 @@ Module KSPCommon
     ' 0: the file exists, 1: it does not.
     Public Function KSPFileIsExist(ByVal sFullPath As String) As Integer
         If sFullPath Is Nothing OrElse sFullPath.Length < 1 Then Return 1
-        Return If(System.IO.File.Exists(sFullPath), 0, 1)
+        Return If(System.IO.File.Exists(sFullPath.Replace("\"c, System.IO.Path.DirectorySeparatorChar)), 0, 1)
     End Function
 
     Public Function KSPGetCurrentDir() As String
