@@ -80,7 +80,6 @@ Partial Class FrmDemandRead
         Me.dtpMonth.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!)
         Me.dtpMonth.CustomFormat = "yyyy/MM"
         Me.dtpMonth.Format = System.Windows.Forms.DateTimePickerFormat.Custom
-        Me.dtpMonth.ShowUpDown = True
         Me.dtpMonth.Location = New System.Drawing.Point(95, 16)
         Me.dtpMonth.Name = "dtpMonth"
         Me.dtpMonth.Size = New System.Drawing.Size(140, 23)
