@@ -122,6 +122,8 @@ Public Class FrmSetMultiGRPInf
         ' window.
         If Loc_UpdatedFlag Then
             Call DoDataPath_SaveInf()
+            ' 登録 already set G_CurrentFolderNo, so the data folder follows it here too.
+            Call DoDataPath_Init2()
         End If
 
         Me.Close()

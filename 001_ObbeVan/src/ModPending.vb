@@ -262,13 +262,6 @@ Public Class FrmAlarmOptionSet : Inherits System.Windows.Forms.Form : End Class
 Public Class FrmMailBaseInfSet : Inherits System.Windows.Forms.Form : End Class
 Public Class FrmSENDTO : Inherits System.Windows.Forms.Form : End Class
 Public Class FrmSendTestMail : Inherits System.Windows.Forms.Form : End Class
-' Issue: Basic, display and comm-base settings, masters, multi-group
-Public Class FrmBaseInfSet : Inherits System.Windows.Forms.Form : End Class
-Public Class FrmDispBaseInfSet : Inherits System.Windows.Forms.Form : End Class
-Public Class FrmGetDataParaSet : Inherits System.Windows.Forms.Form : End Class
-Public Class FrmMasClient : Inherits System.Windows.Forms.Form : End Class
-Public Class FrmMasGroup : Inherits System.Windows.Forms.Form : End Class
-Public Class FrmMasChannel : Inherits System.Windows.Forms.Form : End Class
 ' Issue: Controller settings: time set, AC control, alarm control, order control, slave units, weekday control
 Public Class FrmTimeSet : Inherits System.Windows.Forms.Form : End Class
 Public Class FrmKUUCHOUKIONOF : Inherits System.Windows.Forms.Form : End Class

@@ -69,7 +69,7 @@ Partial Public Class FrmMain
 
     Private Sub subKOKISet()
         Dim KokiSu2 As Integer = G_NumKOKI
-        Dim frmDemRead = New FrmBaseInfSet
+        Dim frmDemRead = New FrmBaseInfSet1
         frmDemRead.ShowDialog()
         frmDemRead.Dispose()
 
