@@ -27,13 +27,13 @@ Partial Class FrmMasChannel
         Me.txtNo = New System.Windows.Forms.TextBox()
         Me.lblName = New System.Windows.Forms.Label()
         Me.txtName = New System.Windows.Forms.TextBox()
-        Me.btnAdd = New System.Windows.Forms.Button()
-        Me.btnChange = New System.Windows.Forms.Button()
-        Me.btnDelete = New System.Windows.Forms.Button()
         Me.lblLocation = New System.Windows.Forms.Label()
         Me.cmbLocation = New System.Windows.Forms.ComboBox()
         Me.lblGroup = New System.Windows.Forms.Label()
         Me.cmbGroup = New System.Windows.Forms.ComboBox()
+        Me.btnAdd = New System.Windows.Forms.Button()
+        Me.btnChange = New System.Windows.Forms.Button()
+        Me.btnDelete = New System.Windows.Forms.Button()
         Me.btnOK = New System.Windows.Forms.Button()
         Me.btnCancel = New System.Windows.Forms.Button()
         CType(Me.DataGridView1, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -51,13 +51,13 @@ Partial Class FrmMasChannel
         Me.pnlMain.Controls.Add(Me.txtNo)
         Me.pnlMain.Controls.Add(Me.lblName)
         Me.pnlMain.Controls.Add(Me.txtName)
-        Me.pnlMain.Controls.Add(Me.btnAdd)
-        Me.pnlMain.Controls.Add(Me.btnChange)
-        Me.pnlMain.Controls.Add(Me.btnDelete)
         Me.pnlMain.Controls.Add(Me.lblLocation)
         Me.pnlMain.Controls.Add(Me.cmbLocation)
         Me.pnlMain.Controls.Add(Me.lblGroup)
         Me.pnlMain.Controls.Add(Me.cmbGroup)
+        Me.pnlMain.Controls.Add(Me.btnAdd)
+        Me.pnlMain.Controls.Add(Me.btnChange)
+        Me.pnlMain.Controls.Add(Me.btnDelete)
         Me.pnlMain.Location = New System.Drawing.Point(0, 0)
         Me.pnlMain.Name = "pnlMain"
         Me.pnlMain.Size = New System.Drawing.Size(560, 462)
@@ -87,6 +87,7 @@ Partial Class FrmMasChannel
         '
         'colName
         '
+        Me.colName.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.Fill
         Me.colName.HeaderText = "名称"
         Me.colName.Name = "colName"
         Me.colName.ReadOnly = True
@@ -137,42 +138,9 @@ Partial Class FrmMasChannel
         Me.txtName.Size = New System.Drawing.Size(374, 28)
         Me.txtName.TabIndex = 2
         '
-        'btnAdd
-        '
-        Me.btnAdd.BackColor = System.Drawing.Color.DarkGreen
-        Me.btnAdd.ForeColor = System.Drawing.Color.White
-        Me.btnAdd.Location = New System.Drawing.Point(170, 335)
-        Me.btnAdd.Name = "btnAdd"
-        Me.btnAdd.Size = New System.Drawing.Size(108, 34)
-        Me.btnAdd.TabIndex = 3
-        Me.btnAdd.Text = "追加"
-        Me.btnAdd.UseVisualStyleBackColor = False
-        '
-        'btnChange
-        '
-        Me.btnChange.BackColor = System.Drawing.Color.DarkGreen
-        Me.btnChange.ForeColor = System.Drawing.Color.White
-        Me.btnChange.Location = New System.Drawing.Point(303, 335)
-        Me.btnChange.Name = "btnChange"
-        Me.btnChange.Size = New System.Drawing.Size(108, 34)
-        Me.btnChange.TabIndex = 4
-        Me.btnChange.Text = "変更"
-        Me.btnChange.UseVisualStyleBackColor = False
-        '
-        'btnDelete
-        '
-        Me.btnDelete.BackColor = System.Drawing.Color.DarkGreen
-        Me.btnDelete.ForeColor = System.Drawing.Color.White
-        Me.btnDelete.Location = New System.Drawing.Point(436, 335)
-        Me.btnDelete.Name = "btnDelete"
-        Me.btnDelete.Size = New System.Drawing.Size(108, 34)
-        Me.btnDelete.TabIndex = 5
-        Me.btnDelete.Text = "削除"
-        Me.btnDelete.UseVisualStyleBackColor = False
-        '
         'lblLocation
         '
-        Me.lblLocation.Location = New System.Drawing.Point(12, 383)
+        Me.lblLocation.Location = New System.Drawing.Point(12, 338)
         Me.lblLocation.Name = "lblLocation"
         Me.lblLocation.Size = New System.Drawing.Size(150, 24)
         Me.lblLocation.Text = "ロケーション"
@@ -180,14 +148,14 @@ Partial Class FrmMasChannel
         'cmbLocation
         '
         Me.cmbLocation.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cmbLocation.Location = New System.Drawing.Point(170, 380)
+        Me.cmbLocation.Location = New System.Drawing.Point(170, 335)
         Me.cmbLocation.Name = "cmbLocation"
         Me.cmbLocation.Size = New System.Drawing.Size(374, 28)
-        Me.cmbLocation.TabIndex = 6
+        Me.cmbLocation.TabIndex = 3
         '
         'lblGroup
         '
-        Me.lblGroup.Location = New System.Drawing.Point(12, 423)
+        Me.lblGroup.Location = New System.Drawing.Point(12, 378)
         Me.lblGroup.Name = "lblGroup"
         Me.lblGroup.Size = New System.Drawing.Size(150, 24)
         Me.lblGroup.Text = "グループ"
@@ -195,10 +163,43 @@ Partial Class FrmMasChannel
         'cmbGroup
         '
         Me.cmbGroup.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cmbGroup.Location = New System.Drawing.Point(170, 420)
+        Me.cmbGroup.Location = New System.Drawing.Point(170, 375)
         Me.cmbGroup.Name = "cmbGroup"
         Me.cmbGroup.Size = New System.Drawing.Size(374, 28)
-        Me.cmbGroup.TabIndex = 7
+        Me.cmbGroup.TabIndex = 4
+        '
+        'btnAdd
+        '
+        Me.btnAdd.BackColor = System.Drawing.Color.DarkGreen
+        Me.btnAdd.ForeColor = System.Drawing.Color.White
+        Me.btnAdd.Location = New System.Drawing.Point(170, 420)
+        Me.btnAdd.Name = "btnAdd"
+        Me.btnAdd.Size = New System.Drawing.Size(108, 34)
+        Me.btnAdd.TabIndex = 5
+        Me.btnAdd.Text = "追加"
+        Me.btnAdd.UseVisualStyleBackColor = False
+        '
+        'btnChange
+        '
+        Me.btnChange.BackColor = System.Drawing.Color.DarkGreen
+        Me.btnChange.ForeColor = System.Drawing.Color.White
+        Me.btnChange.Location = New System.Drawing.Point(303, 420)
+        Me.btnChange.Name = "btnChange"
+        Me.btnChange.Size = New System.Drawing.Size(108, 34)
+        Me.btnChange.TabIndex = 6
+        Me.btnChange.Text = "変更"
+        Me.btnChange.UseVisualStyleBackColor = False
+        '
+        'btnDelete
+        '
+        Me.btnDelete.BackColor = System.Drawing.Color.DarkGreen
+        Me.btnDelete.ForeColor = System.Drawing.Color.White
+        Me.btnDelete.Location = New System.Drawing.Point(436, 420)
+        Me.btnDelete.Name = "btnDelete"
+        Me.btnDelete.Size = New System.Drawing.Size(108, 34)
+        Me.btnDelete.TabIndex = 7
+        Me.btnDelete.Text = "削除"
+        Me.btnDelete.UseVisualStyleBackColor = False
         '
         'btnOK
         '
@@ -254,13 +255,13 @@ Partial Class FrmMasChannel
     Friend WithEvents txtNo As System.Windows.Forms.TextBox
     Friend WithEvents lblName As System.Windows.Forms.Label
     Friend WithEvents txtName As System.Windows.Forms.TextBox
-    Friend WithEvents btnAdd As System.Windows.Forms.Button
-    Friend WithEvents btnChange As System.Windows.Forms.Button
-    Friend WithEvents btnDelete As System.Windows.Forms.Button
     Friend WithEvents lblLocation As System.Windows.Forms.Label
     Friend WithEvents cmbLocation As System.Windows.Forms.ComboBox
     Friend WithEvents lblGroup As System.Windows.Forms.Label
     Friend WithEvents cmbGroup As System.Windows.Forms.ComboBox
+    Friend WithEvents btnAdd As System.Windows.Forms.Button
+    Friend WithEvents btnChange As System.Windows.Forms.Button
+    Friend WithEvents btnDelete As System.Windows.Forms.Button
     Friend WithEvents btnOK As System.Windows.Forms.Button
     Friend WithEvents btnCancel As System.Windows.Forms.Button
 End Class

@@ -1,7 +1,7 @@
 ''' <summary>
 ''' CHマスタ登録 (CH 1～20 の名称・ロケーション・グループ)。FrmMasClient (ロケーション) と
 ''' FrmMasGroup (グループ) はこの画面を継承し、ファイルと番号の上限を替えて
-''' ロケーション・グループ欄を隠す。ファイルの形式は ModMaster。
+''' ロケーション・グループ欄を隠す (Load)。ファイルの形式は ModMaster。
 ''' 追加・変更・削除は画面上の一覧だけを変え、登録でファイルに保存する。戻るは何も変えない。
 ''' </summary>
 Public Class FrmMasChannel
@@ -147,6 +147,20 @@ Public Class FrmMasChannel
     End Sub
 
     Private Sub FrmMasChannel_Load(sender As Object, e As EventArgs) Handles Me.Load
+        ' ロケーション・グループ欄の無いマスタは、その欄を隠して画面を縮める。
+        If Not DoHasLocGrp() Then
+            Dim intH As Integer = btnAdd.Top - cmbLocation.Top
+            For Each c As Control In New Control() {lblLocation, cmbLocation, lblGroup, cmbGroup}
+                c.Visible = False
+            Next
+            For Each c As Control In New Control() {btnAdd, btnChange, btnDelete, btnOK, btnCancel}
+                c.Top -= intH
+            Next
+            colLocation.Visible = False
+            colGroup.Visible = False
+            pnlMain.Height -= intH
+            Me.Height -= intH
+        End If
         Me.Icon = G_MyIcon
         Call DoCenterForm(Me)
         Call DoSwitchingLanguage()
