@@ -51,8 +51,8 @@ Module ModMain
     Public Function DoMakeFileFullPath(ByVal sFileName As String) As String
         If sFileName.Length < 1 Then Return ""
         ' A colon after the first character marks a drive path such as "C:\a.wav", which is used
-        ' as is.
-        If sFileName.IndexOf(":") > 0 Then Return sFileName
+        ' as is, as is a rooted path such as "/home/a.wav".
+        If sFileName.IndexOf(":") > 0 OrElse System.IO.Path.IsPathRooted(sFileName) Then Return sFileName
 
         Return KSPMyAppDir() & "\" & sFileName
     End Function

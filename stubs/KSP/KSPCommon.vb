@@ -22,11 +22,19 @@ Module KSPCommon
         System.Environment.CurrentDirectory = sDir
     End Sub
 
-    ' Negative when another process of this program is already running.
+    ' Negative when another process of this program is already running. Mono names the other
+    ' managed processes "mono-sgen": the exe they run is read from their command line (/proc).
     Public Function KSPCheckDuplicateRun() As Integer
         Dim Me1 As Process = Process.GetCurrentProcess()
-        For Each p As Process In Process.GetProcessesByName(Me1.ProcessName)
-            If p.Id <> Me1.Id Then Return -1
+        For Each p As Process In Process.GetProcesses()
+            Try
+                If p.Id = Me1.Id Then Continue For
+                If p.ProcessName = Me1.ProcessName Then Return -1
+                If Not p.ProcessName.StartsWith("mono") Then Continue For
+                Dim sExe As String = System.IO.File.ReadAllText("/proc/" & p.Id & "/cmdline").Split(ChrW(0)).Skip(1).FirstOrDefault(Function(a) Not a.StartsWith("-"))
+                If String.Compare(System.IO.Path.GetFileName(sExe), Me1.ProcessName & ".exe", True) = 0 Then Return -1
+            Catch ex As Exception   ' the process has ended meanwhile
+            End Try
         Next
         Return 0
     End Function
