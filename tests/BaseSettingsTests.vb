@@ -59,14 +59,61 @@ Public Class BaseSettingsTests
         Assert.True(Acted, GetType(T).Name & " did not open")
     End Sub
 
-    ' Job 1: the toolbar's 基本設定 and the right-click 基本設定 both open FrmBaseInfSet1.
+    ' A WAV of 1 second (8 kHz, 16 bit, mono) of random samples; returns the samples.
+    Private Shared Function DoMakeWav(ByVal sFile As String) As Byte()
+        Dim Data(15999) As Byte
+        Call New Random(8).NextBytes(Data)
+        Using w As New BinaryWriter(File.Create(sFile))
+            w.Write("RIFF".ToCharArray()) : w.Write(36 + Data.Length) : w.Write("WAVEfmt ".ToCharArray())
+            w.Write(16) : w.Write(1S) : w.Write(1S) : w.Write(8000) : w.Write(16000) : w.Write(2S) : w.Write(16S)
+            w.Write("data".ToCharArray()) : w.Write(Data.Length) : w.Write(Data)
+        End Using
+        Return Data
+    End Function
+
+    ' The samples that reached the ALSA stand-in's file (waits up to 10 s for intLen bytes).
+    Private Shared Function DoWaitSound(ByVal sOut As String, ByVal intLen As Integer) As Byte()
+        For i As Integer = 1 To 100
+            If File.Exists(sOut) AndAlso New FileInfo(sOut).Length >= intLen Then Exit For
+            Threading.Thread.Sleep(100)
+        Next
+        Assert.True(File.Exists(sOut), "nothing played")
+        Return File.ReadAllBytes(sOut)
+    End Function
+
+    ' A file dropped on a box, as Explorer drops it.
+    Private Shared Sub DoDropFile(ByVal box As Control, ByVal sFile As String)
+        Dim ev As New DragEventArgs(New DataObject(DataFormats.FileDrop, New String() {sFile}), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy)
+        GetType(Control).GetMethod("OnDragDrop", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(box, {ev})
+    End Sub
+
+    ' Ends the PlayWav.exe that the dialog started for sFile (by its process id).
+    Private Shared Sub DoEndPlayWav(ByVal sFile As String)
+        For Each sDir In Directory.GetDirectories("/proc")
+            Dim intId As Integer
+            If Integer.TryParse(Path.GetFileName(sDir), intId) AndAlso File.Exists(sDir & "/cmdline") Then
+                Try
+                    If File.ReadAllText(sDir & "/cmdline").Contains(sFile) Then Process.GetProcessById(intId).Kill()
+                Catch ex As Exception
+                End Try
+            End If
+        Next
+    End Sub
+
+    ' Job 1: the toolbar's 基本設定 and the right-click 基本設定 both open FrmBaseInfSet1; a sound
+    ' file dropped on its box is played by 試聴 through PlayWav.exe (ALSA stand-in).
     <Fact>
-    Public Sub BaseInf_BothMenus_ContractSavedAndBarRedrawn_EmptySoundRefused()
+    Public Sub BaseInf_BothMenus_ContractSavedAndBarRedrawn_DroppedSoundPlays_EmptyRefused()
         DoWithFilesKept(
             Sub()
                 Dim f As New FrmMain
                 f.Show()
                 Dim Paints As Integer = 0
+                Dim sWav As String = Path.Combine(G_MyPath, "i8try_" & Guid.NewGuid().ToString("N") & ".wav")
+                Dim sOut As String = sWav & ".raw"
+                Dim Samples As Byte() = DoMakeWav(sWav)
+                Environment.SetEnvironmentVariable("ALSA_CONFIG_PATH", "/usr/share/alsa/alsa.conf:" & Path.GetFullPath(Path.Combine(G_MyPath, "../../../../stubs/alsa/asound.conf")))
+                Environment.SetEnvironmentVariable("PLAYWAV_SOUND_OUT", sOut)
                 AddHandler f.picProgress.Paint, Sub() Paints += 1
                 Try
                     Dim Msgs = TestUi.DoAnswerMessageBoxes(
@@ -74,6 +121,11 @@ Public Class BaseSettingsTests
                                                             Sub(d)
                                                                 d.txtCHUUI.Text = ""
                                                                 d.btnTryMusicCHUUI.PerformClick()
+                                                                DoDropFile(d.txtKEIKAI, sWav)
+                                                                Assert.Equal(sWav, d.txtKEIKAI.Text)
+                                                                d.btnTryMusicKEIKAI.PerformClick()
+                                                                Dim Played As Byte() = DoWaitSound(sOut, 4000)
+                                                                Assert.Equal(Samples.Take(Played.Length), Played)
                                                                 d.txtDMDKEIYAKU.Text = "450"
                                                                 Paints = 0
                                                                 d.btnOK.PerformClick()
@@ -96,6 +148,9 @@ Public Class BaseSettingsTests
                     f.Close()
                     f.Dispose()
                     G_DMDKEIYAKU = 0
+                    DoEndPlayWav(sWav)
+                    File.Delete(sWav)
+                    File.Delete(sOut)
                 End Try
             End Sub)
     End Sub
@@ -250,6 +305,7 @@ Public Class BaseSettingsTests
                     G_CurrentFolderNo = 0 : G_FolderIPADR(3) = "" : G_FolderPORT(3) = 0
                     DoDataPath_SetParentFolder()
                     If Directory.Exists("C:/GRPMULTI/03") Then Directory.Delete("C:/GRPMULTI/03")
+                    If Directory.Exists("C:/GRPMULTI") AndAlso Not Directory.EnumerateFileSystemEntries("C:/GRPMULTI").Any() Then Directory.Delete("C:/GRPMULTI")
                 End Try
             End Sub)
     End Sub
