@@ -45,24 +45,6 @@ Module ModPendingStart
         KEY_RETURN
         KEY_PASTE
     End Enum
-    Public Const GC_PROTOCOL_INIFILE As String = "PROTOCOL.INI"
-    Public Class clsSETTEIFileOpe
-        Public Sub DoReadKOKIExistFlag()
-        End Sub
-        Public Sub DoReadONDOKOKIExistFlag()
-        End Sub
-        Public Sub DoReadJUNJOControl()
-        End Sub
-        Public Sub DoReadKUUCHOUKIControl()
-        End Sub
-        Public Sub DoReadKEIHOUControl()
-        End Sub
-    End Class
-    Public ModSETTEIFileOpe As New clsSETTEIFileOpe
-    Public Sub DoReadChartIni()
-    End Sub
-    Public Sub DoReadCommSelect()
-    End Sub
     Public Sub DoDemandEcoViewerInit()
     End Sub
 End Module

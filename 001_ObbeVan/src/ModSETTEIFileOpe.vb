@@ -1,0 +1,109 @@
+'====================================================================================================
+' 設定ファイル（INI）の読込み
+'
+' CONTROL.INI (GC_CONTROL_INIFILE, G_MyPath\CONTROL.INI) — 子機と制御の設定。nn = 01..89 (GC_NumKOKIMax)
+'   [KOKI]      EXISTnn = 1/0   空調子機 nn が有る            -> G_KOKI_ExistFlag(nn)
+'   [ONDOKOKI]  EXISTnn = 1/0   温度子機 nn が有る            -> G_ONDOKOKI_ExistFlag(nn)
+'   [JUNJO]     ORDERnn = 子機番号  nn 番目に制御する子機 (0=無し) -> G_JUNJO_ORDER(nn)
+'   [KUUCHOUKI] CTLnn   = 1/0   空調子機 nn をデマンド制御する -> G_KUUCHOUKI_CTL(nn)
+'   [KEIHOU]    ONOFnn  = 1/0   子機 nn に警報制御を掛ける     -> G_KEIHOU_ONOF(nn)
+'               RATE1..RATE3 = 0..100  警報 注意/警戒/限界 の制御率(%) -> G_KEIHOU_RATE(1..3)
+'
+' PROTOCOL.INI (GC_PROTOCOL_INIFILE) — コントローラとの通信条件
+'   [COMMSELECT] TCP = 1 TCP/IP, 0 RS232C                   -> G_TCP
+'   [TCPIP]      IP, PORT                                   -> G_IP00, G_PORT00
+'   [RS232C]     GOUKKINO (号機No), COMPORT, BAUDRATE, DATABITS,
+'                PARITY (一覧の番号 0 NONE/1 ODD/2 EVEN), STOPBITS (個数 1/2)  FrmBaseInfSet2 が書く形
+'
+' 無いキーは今の値のまま（既定値として今の値を渡す）。
+'====================================================================================================
+Imports System.IO.Ports
+
+Module ModSETTEIFile
+    Public Const GC_PROTOCOL_INIFILE As String = "PROTOCOL.INI"
+
+    Public G_JUNJO_ORDER(89) As Integer
+    Public G_KUUCHOUKI_CTL(89) As Integer
+    Public G_KEIHOU_ONOF(89) As Integer
+    Public G_KEIHOU_RATE(3) As Integer
+
+    ' With ModSETTEIFileOpe ... (ModMain.Init) は式を要するので、オブジェクトとして置く
+    Public ModSETTEIFileOpe As New clsSETTEIFileOpe
+
+    ' グラフの目盛り ([GRAPH] DMDSCALE、InitDefault が読む) を GC_GRAPH_MEMORISCALE_MIN..MAX に収める。範囲外は既定値
+    Public Sub DoReadChartIni()
+        If G_Graph1Scale < GC_GRAPH_MEMORISCALE_MIN Or G_Graph1Scale > GC_GRAPH_MEMORISCALE_MAX Then
+            G_Graph1Scale = GC_GRAPH_MEMORISCALE_DEF
+        End If
+    End Sub
+
+    Public Sub DoReadCommSelect()
+        Dim sIni As String = G_MyPath & "\" & GC_PROTOCOL_INIFILE
+        Dim sSEC As String = "COMMSELECT"
+        G_TCP = (Val(KSPDoGetIniString(sSEC, "TCP", IIf(G_TCP, "1", "0"), sIni)) <> 0)
+
+        sSEC = "TCPIP"
+        G_IP00 = KSPDoGetIniString(sSEC, "IP", G_IP00, sIni)
+        G_PORT00 = CInt(Val(KSPDoGetIniString(sSEC, "PORT", G_PORT00.ToString, sIni)))
+
+        sSEC = "RS232C"
+        G_GOUKINo = CInt(Val(KSPDoGetIniString(sSEC, "GOUKKINO", G_GOUKINo.ToString, sIni)))
+        G_ConnectRS232C_Port = KSPDoGetIniString(sSEC, "COMPORT", G_ConnectRS232C_Port, sIni)
+        G_RS232CBaudRate = CInt(Val(KSPDoGetIniString(sSEC, "BAUDRATE", G_RS232CBaudRate.ToString, sIni)))
+        G_RS232CDataBits = CInt(Val(KSPDoGetIniString(sSEC, "DATABITS", G_RS232CDataBits.ToString, sIni)))
+        Select Case Val(KSPDoGetIniString(sSEC, "PARITY", "-1", sIni))
+            Case 0
+                G_RS232CParity = Parity.None
+            Case 1
+                G_RS232CParity = Parity.Odd
+            Case 2
+                G_RS232CParity = Parity.Even
+        End Select
+        Select Case Val(KSPDoGetIniString(sSEC, "STOPBITS", "-1", sIni))
+            Case 1
+                G_RS232CStopBits = StopBits.One
+            Case 2
+                G_RS232CStopBits = StopBits.Two
+        End Select
+    End Sub
+End Module
+
+Public Class clsSETTEIFileOpe
+
+    Private Function DoIniPath() As String
+        Return G_MyPath & "\" & GC_CONTROL_INIFILE
+    End Function
+
+    ' [sSEC] sKEYnn (nn = 01..GC_NumKOKIMax) を Flag(nn) に読む
+    Private Sub DoReadPerKOKI(ByVal sSEC As String, ByVal sKEY As String, ByVal Flag() As Integer)
+        Dim sIni As String = DoIniPath()
+        For nn As Integer = 1 To GC_NumKOKIMax
+            Flag(nn) = CInt(Val(KSPDoGetIniString(sSEC, sKEY & nn.ToString("00"), Flag(nn).ToString, sIni)))
+        Next
+    End Sub
+
+    Public Sub DoReadKOKIExistFlag()
+        DoReadPerKOKI("KOKI", "EXIST", G_KOKI_ExistFlag)
+    End Sub
+
+    Public Sub DoReadONDOKOKIExistFlag()
+        DoReadPerKOKI("ONDOKOKI", "EXIST", G_ONDOKOKI_ExistFlag)
+    End Sub
+
+    Public Sub DoReadJUNJOControl()
+        DoReadPerKOKI("JUNJO", "ORDER", G_JUNJO_ORDER)
+    End Sub
+
+    Public Sub DoReadKUUCHOUKIControl()
+        DoReadPerKOKI("KUUCHOUKI", "CTL", G_KUUCHOUKI_CTL)
+    End Sub
+
+    Public Sub DoReadKEIHOUControl()
+        DoReadPerKOKI("KEIHOU", "ONOF", G_KEIHOU_ONOF)
+        Dim sIni As String = DoIniPath()
+        For ii As Integer = 1 To 3
+            G_KEIHOU_RATE(ii) = CInt(Val(KSPDoGetIniString("KEIHOU", "RATE" & ii.ToString, G_KEIHOU_RATE(ii).ToString, sIni)))
+        Next
+    End Sub
+
+End Class
