@@ -652,6 +652,7 @@ Partial Public Class FrmMain
 
         '初期設定
         DoInit()
+        DoSwitchingLanguage()
 
 
         'ALARM MAIL関連の初期値設定
@@ -659,6 +660,9 @@ Partial Public Class FrmMain
 
         'License
         DoInitLicenseProc()
+
+        'DemandEcoViewer関連の初期化
+        Call DoDemandEcoViewerInit()
 
         ' Outside mode 0, the controller time-set and alarm control menu items are hidden.
         If G_MyMode <> 0 Then
@@ -677,9 +681,6 @@ Partial Public Class FrmMain
         If G_CommScreenView <> 0 Then
             FrmComm.Show()
         End If
-
-        'DemandEcoViewer関連の初期化
-        Call DoDemandEcoViewerInit()
 
         Me.Show()
     End Sub

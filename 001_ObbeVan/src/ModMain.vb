@@ -39,6 +39,19 @@ Module ModMain
     Public Const GC_MAX_QUEUE_UDP = 4
 
     Public G_MyPath As String
+    Public G_MyLOGLevelNow As Integer = 5
+    Public G_Language As Integer = 0    '0:日本語 それ以外:English ([SYSTEM] LANGUAGE)
+    Public G_MSG_NONE_MSG As String = "無し"
+    Public G_MSG_EXIS_MSG As String = "有り"
+
+    ' KeyPress の文字コード
+    Public Enum e_KEY
+        KEY_NOP = 0
+        KEY_COPY = 3
+        KEY_DELETE = 8
+        KEY_RETURN = 13
+        KEY_PASTE = 22
+    End Enum
 
     Public Const GC_START_MSG As String = "Start."
     Public Const GC_END_MSG As String = "End."
@@ -73,6 +86,11 @@ Module ModMain
 
     End Sub
 
+    ' DemandEcoViewer関連の初期化: FOLDER.INI, マルチGRPライセンス, データフォルダ。ライセンス処理の後、画面の初期化の前に呼ぶ
+    Public Sub DoDemandEcoViewerInit()
+        ModDataPath.DoDataPath_Init()
+    End Sub
+
     ''' <summary>
     ''' Each read passes the current value as the default, so a missing key leaves the initial value
     ''' in place. Val turns non-numeric text into 0.
@@ -93,6 +111,13 @@ Module ModMain
         strKeyword = "LogLevel"
         ' The default here is the fixed text "5", not the current value of G_MyLOGLevelNow.
         G_MyLOGLevelNow = CInt(Val(KSPDoGetIniString(strSection, strKeyword, "5", strInifile)))
+
+        strKeyword = "LANGUAGE"
+        G_Language = CInt(Val(KSPDoGetIniString(strSection, strKeyword, G_Language.ToString, strInifile)))
+        If G_Language <> 0 Then
+            G_MSG_NONE_MSG = "None"
+            G_MSG_EXIS_MSG = "Exist"
+        End If
 
         strKeyword = "DISPMAX"
         G_WinMaximizeFlag = CInt(Val(KSPDoGetIniString(strSection, strKeyword, "1", strInifile)))

@@ -2,61 +2,6 @@
 ' Each block names its issue; the issue moves its members out of this file into their real
 ' module with their real bodies. When the last is done this file is gone.
 
-' ===== Issue: ObbeVan builds and its main window starts =====
-Module ModLicense
-    Public Const GC_APPLI_LICENSE_07ESM As String = "07ESM"
-    Public Const GC_APPLI_LICENSE_10DMC As String = "10DMC"
-    Public Const GC_LICENSE_BUNRUI1 As Integer = 1
-    Public Const GC_LICENSE_BUNRUI9 As Integer = 9
-    Public G_LicensedMAC_BACKUP As String = ""
-    Public G_LicensedMAC As String = ""
-    Public G_HaveLicense As Integer
-    Public G_HaveMailLicense As Integer
-    Public G_LastDayAutoRecvOPTION1 As Integer
-    Public G_TrialVer_Msg As String = ""
-    Public G_TrialVer_Msg2 As String = ""
-    Public Function DoLicenseCheck_CheckMAC() As Integer
-        Return -1
-    End Function
-    Public Function DoLicenseCheck_RetLicenceExistFlag(ByVal sAppLicense As String) As Integer
-        Return -1
-    End Function
-    Public Function DoLicenseCANDOFUNC(ByVal intClass As Integer) As Integer
-        Return 0
-    End Function
-    Public Sub DoLicenceInit()
-    End Sub
-    Public Function DoLicenseCheck(ByVal sAppLicense As String) As Integer
-        Return -1
-    End Function
-    Public Sub DoLicenceInitOption()
-    End Sub
-End Module
-
-Module ModPendingStart
-    Public G_MyLOGLevelNow As Integer = 5
-    Public G_Language As Integer
-    Public G_MSG_NONE_MSG As String = ""
-    Public G_MSG_EXIS_MSG As String = ""
-    Public Enum e_KEY
-        KEY_NOP
-        KEY_COPY
-        KEY_DELETE
-        KEY_RETURN
-        KEY_PASTE
-    End Enum
-    Public Sub DoDemandEcoViewerInit()
-    End Sub
-End Module
-
-Public Class FrmComm
-    Inherits System.Windows.Forms.Form
-    Public Sub DoDisp1(ByVal sMsg As String)
-    End Sub
-    Public Sub DoDisp2(ByVal sMsg As String)
-    End Sub
-End Class
-
 ' ===== Issue: Demand controller over TCP/IP: connect, poll, show demand, disconnect =====
 Module ModBeLinksProtocol
     Public G_TCP As Boolean = True
