@@ -42,7 +42,7 @@ Module ModBeLinksFileECO
     Public Const GC_BELINKSFILE_BUFMAX As Integer = 1000
     Public G_BeLinksFileBuf(GC_BELINKSFILE_BUFMAX) As String    '1行目=添字1
     Public G_BeLinksFileBufCnt As Integer
-    Public G_BeLinksFileRecvSts As Integer  '0:受信中 1:受信終了 -1:データ無し
+    Public G_BeLinksFileRecvSts As Integer  '0:受信中 1:受信終了 -1:データ無し -2:行数不一致
 
     Public Const GC_BELINKSFILE_KIND_ECO As Integer = 1
     Public Const GC_BELINKSFILE_KIND_TEMP As Integer = 3
