@@ -9,7 +9,14 @@ Public Class DataViewTests
     Private ReadOnly Loc_SavedDir As String = Environment.CurrentDirectory
     Private ReadOnly Loc_Dir As String = Path.Combine(Path.GetTempPath(), "dataview_" & Guid.NewGuid().ToString("N"))
 
+    Private ReadOnly Loc_MasFile As String = Path.Combine(KSPMyAppDir(), GC_MAS_CH_INIFILE)
+
     Public Sub New()
+        G_MyPath = KSPMyAppDir()
+        G_Language = 0
+        G_NumKOKI = 10
+        File.Delete(Loc_MasFile)
+        KSPDoSetIniString("CH", "NAME01", "1F空調機", Loc_MasFile)
         Directory.CreateDirectory(Loc_Dir)
         Environment.CurrentDirectory = Loc_Dir
         DoDataPath_SetParentFolder()
@@ -18,11 +25,14 @@ Public Class DataViewTests
     Public Sub Dispose() Implements IDisposable.Dispose
         Environment.CurrentDirectory = Loc_SavedDir
         Directory.Delete(Loc_Dir, True)
+        File.Delete(Loc_MasFile)
     End Sub
 
-    ' A temperature day file as ModBeLinksFileTEMP checks it: header "YY/MM/DD", 48 half hours.
-    Private Shared Function DoWriteTempFile(ByVal d As Date, ByVal intCH As Integer) As String
-        Dim sPath As String = DoMakeBeLinksFileFullPathTEMP4Write(d.Year, d.Month, d.Day, intCH)
+    ' A day file as DoTempCheckDataFile checks it (temperature, and eco in EC1): header "YY/MM/DD",
+    ' 48 half hours of four values.
+    Private Shared Function DoWriteTempFile(ByVal d As Date, ByVal intCH As Integer, Optional ByVal sPath As String = Nothing) As String
+        sPath = If(sPath, DoMakeBeLinksFileFullPathTEMP(d.Year, d.Month, d.Day, intCH))
+        KSPDoMakeCascadeDir2MakeFile2(sPath)
         Dim Lines As New List(Of String) From {d.ToString("yy\/MM\/dd")}
         For i As Integer = 0 To 47
             Lines.Add(intCH.ToString("00") & vbTab & (i \ 2).ToString("00") & ":" & If(i Mod 2 = 0, "00", "30") &
@@ -47,6 +57,78 @@ Public Class DataViewTests
             tmr.Stop()
             tmr.Dispose()
         End Try
+    End Sub
+
+    ' Clicks FrmMain's menu item; act runs on the dialog T once it is shown, then it is closed.
+    Private Shared Function DoOnDialog(Of T As Form)(ByVal item As ToolStripItem, ByVal act As Action(Of T)) As List(Of String)
+        Dim Err As Exception = Nothing
+        Dim tmr As New Timer With {.Interval = 100}
+        AddHandler tmr.Tick, Sub()
+                                 Dim d = Application.OpenForms.OfType(Of T)().FirstOrDefault()
+                                 If d Is Nothing OrElse Not d.Visible Then Exit Sub
+                                 tmr.Stop()
+                                 Try
+                                     act(d)
+                                 Catch ex As Exception
+                                     Err = ex
+                                 End Try
+                                 d.Close()
+                             End Sub
+        tmr.Start()
+        Try
+            Return TestUi.DoAnswerMessageBoxes(Sub() item.PerformClick())
+        Finally
+            tmr.Dispose()
+            If Err IsNot Nothing Then Throw New Exception("in the dialog", Err)
+        End Try
+    End Function
+
+    ' 生データ表示(デマンド) (FrmMain's menu, no licence gate): a month with a file shows its
+    ' channels, a month without one says so.
+    <Fact>
+    Public Sub DemandRawData_MonthShowsItsChannels_MonthWithoutSaysSo()
+        Dim Lines As New List(Of String)
+        For ch As Integer = 1 To 20
+            Lines.Add(ch.ToString("0000") & (1000 + ch).ToString("00000000") & (4321 + ch).ToString("000000") & "17" & ch.ToString("0000"))
+        Next
+        File.WriteAllLines(DoMakeBeLinksFileFullPathDMD4Write(2024, 6).Replace("\"c, "/"c), Lines)
+        Dim Rows As New List(Of String)
+        Dim Msgs As List(Of String) = Nothing
+        Using frmMain As New FrmMain
+            Msgs = DoOnDialog(Of FrmCalenderSelectDMD)(frmMain.生データ表示デマンドToolStripMenuItem,
+                Sub(d)
+                    d.calSelect.SetDate(#6/20/2024#)
+                    d.btnOK.PerformClick()
+                    For Each r As DataGridViewRow In d.dgvData.Rows
+                        Rows.Add(String.Join("|", r.Cells.Cast(Of DataGridViewCell).Select(Function(c) CStr(c.Value))))
+                    Next
+                    d.calSelect.SetDate(#7/1/2024#)
+                    d.btnOK.PerformClick()
+                    Assert.Equal(0, d.dgvData.Rows.Count)
+                End Sub)
+        End Using
+        Assert.Equal(20, Rows.Count)
+        Assert.Equal("01|1F空調機|1001|432.2|17", Rows(0))
+        Assert.Equal("20||1020|434.1|17", Rows(19))
+        Assert.Contains("データがありません", Assert.Single(Msgs))
+    End Sub
+
+    ' 生データ表示(空調機) (begins behind the licence check): a day's eco file shows its 48 half
+    ' hours in kWh with their total, channels named from the CH master; a day without says so.
+    <Fact>
+    Public Sub EcoRawData_DayShows48RowsInKWh_DayWithoutSaysSo()
+        DoWriteTempFile(#7/9/2024#, 1, DoMakeBeLinksFileFullPathECO(2024, 7, 9, 1))
+        Using frm As New FrmCalenderSelect
+            frm.Show()
+            Assert.Equal("01 1F空調機", frm.cmbCH.Items(0))
+            Assert.Equal(10, frm.cmbCH.Items.Count)
+            frm.calSelect.SetDate(#7/9/2024#)
+            Assert.Empty(TestUi.DoAnswerMessageBoxes(Sub() frm.btnOK.PerformClick()))
+            Assert.Equal(48, frm.dgvData.Rows.Count)
+            Assert.Equal({"01", "00:30", "12.01", "10.00", "0.00", "8.75", "30.76"}, frm.dgvData.Rows(1).Cells.Cast(Of DataGridViewCell).Select(Function(c) CStr(c.Value)))
+            frm.calSelect.SetDate(#7/10/2024#)
+            Assert.Contains("データがありません", Assert.Single(TestUi.DoAnswerMessageBoxes(Sub() frm.btnOK.PerformClick())))
+        End Using
     End Sub
 
     Private Shared Function DoShowTemp(ByVal d As Date, ByVal intCH As Integer) As FrmCalenderSelectTEMP
@@ -101,30 +183,30 @@ Public Class DataViewTests
             File.Delete(sCsv)
         End Try
     End Sub
-    ' 履歴: each of the four menus' job numbers shows its own file newest first with its title; an
-    ' empty or missing file gives an empty list.
+    ' 履歴: each of the four menus' job numbers shows its own file (ModBeLinksFileECO's layout)
+    ' newest first under its title; an empty or missing file gives an empty list.
     <Fact>
     Public Sub Histories_EachJobShowsItsFileNewestFirst_EmptyOrMissingShowsNothing()
-        Dim sDir As String = DoRetPath_DMDRIREKI().Replace("\"c, "/"c)
-        Directory.CreateDirectory(sDir)
-        Dim Jobs = {("DMDRIREKI.TXT", "デマンド警報履歴"), ("COMRIREKI.TXT", "通信エラー履歴"), ("UPDRIREKI.TXT", "変更設定履歴"), ("PWRRIREKI.TXT", "電源履歴")}
-        For j As Integer = 0 To 2
-            File.WriteAllLines(sDir & Jobs(j).Item1, {"2024/07/01 10:00 " & Jobs(j).Item2, "2024/07/02 11:00 " & Jobs(j).Item2}, Text.Encoding.GetEncoding("shift_jis"))
-        Next
-        File.WriteAllText(sDir & Jobs(3).Item1, "")
+        Dim Jobs = {({"A2" & vbTab & "0412.5", "A0" & vbTab & "0300.0"}, "デマンド警報履歴", "警戒警報  412.5kW", "警報解除  300.0kW"),
+                    ({"E1" & vbTab & "03", "E0" & vbTab & "03"}, "通信エラー履歴", "子機通信エラー  子機03", "通信復旧  子機03"),
+                    ({"U1" & vbTab & "KISETU", "U1" & vbTab & "TIME"}, "変更設定履歴", "設定変更  KISETU", "設定変更  TIME"),
+                    (New String() {}, "電源履歴", "", "")}
         For j As Integer = 0 To 3
+            Dim sFile As String = DoMakeBeLinksFileFullPathRIREKI(j + 1)
+            KSPDoMakeCascadeDir2MakeFile2(sFile)
+            File.WriteAllLines(sFile.Replace("\"c, "/"c), Jobs(j).Item1.Select(Function(x, n) "2024/07/0" & (n + 1) & " 10:00:00" & vbTab & x), Text.Encoding.GetEncoding("shift_jis"))
             G_IF_RIREKIJobNo = {GC_IF_RIREKI_JOB1, GC_IF_RIREKI_JOB2, GC_IF_RIREKI_JOB3, GC_IF_RIREKI_JOB4}(j)
             Using frm As New FrmRireki
                 frm.Show()
                 Assert.Equal(Jobs(j).Item2, frm.lblTitle.Text)
                 If j < 3 Then
-                    Assert.Equal({"2024/07/02 11:00 " & Jobs(j).Item2, "2024/07/01 10:00 " & Jobs(j).Item2}, frm.lstRireki.Items.Cast(Of String)())
+                    Assert.Equal({"2024/07/02 10:00:00  " & Jobs(j).Item4, "2024/07/01 10:00:00  " & Jobs(j).Item3}, frm.lstRireki.Items.Cast(Of String)())
                 Else
                     Assert.Empty(frm.lstRireki.Items)
                 End If
             End Using
         Next
-        File.Delete(sDir & Jobs(0).Item1)
+        File.Delete(DoMakeBeLinksFileFullPathRIREKI(1).Replace("\"c, "/"c))
         G_IF_RIREKIJobNo = GC_IF_RIREKI_JOB1
         Using frm As New FrmRireki
             frm.Show()

@@ -84,9 +84,6 @@ Public Class FrmKISETUBETUTimeSet : Inherits System.Windows.Forms.Form : End Cla
 Public Class FrmKISETUBETUTimeSetSimple : Inherits System.Windows.Forms.Form : End Class
 Public Class FrmKISETUBETUControl : Inherits System.Windows.Forms.Form : End Class
 Public Class FrmKISETUBETUControlSimple : Inherits System.Windows.Forms.Form : End Class
-' Issue: Raw data and history display, CSV export
-Public Class FrmCalenderSelectDMD : Inherits System.Windows.Forms.Form : End Class
-Public Class FrmCalenderSelect : Inherits System.Windows.Forms.Form : End Class
 ' Issue: CH comparison graph, eco-data analysis and the monthly mail
 Public Class FrmEcoGraph : Inherits System.Windows.Forms.Form : End Class
 Public Class FrmAnalyzeEcoData : Inherits System.Windows.Forms.Form : End Class

@@ -1,5 +1,5 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Class FrmCalenderSelectTEMP
+Partial Class FrmCalenderSelect
     Inherits System.Windows.Forms.Form
 
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -44,7 +44,7 @@ Partial Class FrmCalenderSelectTEMP
         Me.btnOK.BackColor = System.Drawing.Color.Red
         Me.btnOK.Font = New System.Drawing.Font("ＭＳ ゴシック", 18.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
         Me.btnOK.ForeColor = System.Drawing.Color.White
-        Me.btnOK.Location = New System.Drawing.Point(10, 250)
+        Me.btnOK.Location = New System.Drawing.Point(10, 255)
         Me.btnOK.Name = "btnOK"
         Me.btnOK.Size = New System.Drawing.Size(220, 35)
         Me.btnOK.TabIndex = 2
@@ -66,6 +66,7 @@ Partial Class FrmCalenderSelectTEMP
         '
         'calSelect
         '
+        Me.calSelect.Font = New System.Drawing.Font("ＭＳ ゴシック", 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
         Me.calSelect.Location = New System.Drawing.Point(10, 10)
         Me.calSelect.MaxSelectionCount = 1
         Me.calSelect.Name = "calSelect"
@@ -75,7 +76,7 @@ Partial Class FrmCalenderSelectTEMP
         '
         Me.lblCH.Font = New System.Drawing.Font("ＭＳ ゴシック", 14.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
         Me.lblCH.ForeColor = System.Drawing.Color.White
-        Me.lblCH.Location = New System.Drawing.Point(10, 205)
+        Me.lblCH.Location = New System.Drawing.Point(10, 215)
         Me.lblCH.Name = "lblCH"
         Me.lblCH.Size = New System.Drawing.Size(40, 24)
         Me.lblCH.Text = "CH"
@@ -84,7 +85,7 @@ Partial Class FrmCalenderSelectTEMP
         '
         Me.cmbCH.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmbCH.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.cmbCH.Location = New System.Drawing.Point(55, 203)
+        Me.cmbCH.Location = New System.Drawing.Point(55, 213)
         Me.cmbCH.Name = "cmbCH"
         Me.cmbCH.Size = New System.Drawing.Size(175, 24)
         Me.cmbCH.TabIndex = 1
@@ -93,6 +94,7 @@ Partial Class FrmCalenderSelectTEMP
         '
         Me.dgvData.AllowUserToAddRows = False
         Me.dgvData.AllowUserToDeleteRows = False
+        Me.dgvData.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.Fill
         Me.dgvData.BackgroundColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
         Me.dgvData.EditMode = System.Windows.Forms.DataGridViewEditMode.EditProgrammatically
         Me.dgvData.Location = New System.Drawing.Point(245, 10)
@@ -101,7 +103,7 @@ Partial Class FrmCalenderSelectTEMP
         Me.dgvData.Size = New System.Drawing.Size(500, 498)
         Me.dgvData.TabIndex = 4
         '
-        'FrmCalenderSelectTEMP
+        'FrmCalenderSelect
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
@@ -117,8 +119,8 @@ Partial Class FrmCalenderSelectTEMP
         Me.Controls.Add(Me.dgvData)
         Me.MaximizeBox = False
         Me.MinimizeBox = False
-        Me.Name = "FrmCalenderSelectTEMP"
-        Me.Text = "温度データ表示"
+        Me.Name = "FrmCalenderSelect"
+        Me.Text = "生データ表示(空調機)"
         CType(Me.dgvData, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
 
