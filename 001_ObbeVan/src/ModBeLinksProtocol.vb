@@ -26,6 +26,15 @@
 '   設定コマンド (設定画面が DoSetQueueBeLinksCMDREQ で要求キューに入れる: E101XA..., JGOY..., AL2...)
 '     名前,データ...         -> ACK,名前            受け付けた
 '                            -> NAK,名前,理由       受け付けない (NAK はログに残す)
+'     (ModCONTROLSet.DoMakeCMD_* が作る。f = 0/1 を子機・曜日の順に並べた文字列)
+'     JGOY,yyyy/MM/dd,HH:mm:ss,w  時刻合わせ (w 曜日 0 日..6 土)。3 回送る。以後の応答の日付・時刻はこの時計
+'     E101XA,f                    空調機制御ON/OFF  f = 子機 1..G_NumKOKI (1 = デマンド制御で入切してよい)
+'     AL2ON,f                     警報制御ON/OFF    f = 子機 1..G_NumKOKI (1 = 警報制御を掛ける)
+'     AL2PC,r1,r2,r3              警報制御率 注意/警戒/限界 (%)
+'     JNJO,u,u...                 順序制御 制御する順の子機番号 (2桁)
+'     KOKI,n,fa,ft                子機設定 n = 空調機台数, fa/ft = 空調子機/温度子機 1..89 の有無
+'     YBEX,f                      曜日制御実行 f = 日..土
+'     YBDT,s,e,r,...              曜日制御データ 日..土 ごとに 開始 HHMM, 終了 HHMM, 制御率 %
 '*****************************************************************************************
 Module ModBeLinksProtocol
     Public Const GC_BELINKS_TIMEOUT As Integer = 30          '応答タイムアウト 受信タイマー(100ms)の回数

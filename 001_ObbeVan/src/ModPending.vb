@@ -141,14 +141,6 @@ Public Class FrmMasClient : Inherits System.Windows.Forms.Form : End Class
 Public Class FrmMasGroup : Inherits System.Windows.Forms.Form : End Class
 Public Class FrmMasChannel : Inherits System.Windows.Forms.Form : End Class
 ' Issue: Controller settings: time set, AC control, alarm control, order control, slave units, weekday control
-Public Class FrmTimeSet : Inherits System.Windows.Forms.Form : End Class
-Public Class FrmKUUCHOUKIONOF : Inherits System.Windows.Forms.Form : End Class
-Public Class FrmKEIHOUCTLOnOF : Inherits System.Windows.Forms.Form : End Class
-Public Class FrmKEIHOUControlPercent : Inherits System.Windows.Forms.Form : End Class
-Public Class FrmJUNJOCONTROL : Inherits System.Windows.Forms.Form : End Class
-Public Class FrmKOKISet : Inherits System.Windows.Forms.Form : End Class
-Public Class FrmYOUBICTLEXESET : Inherits System.Windows.Forms.Form : End Class
-Public Class FrmYOUBICTLSET : Inherits System.Windows.Forms.Form : End Class
 ' Issue: Seasonal control settings: season zones, time zones, control rates, and their simple screens
 Public Class FrmKISETUTAISet : Inherits System.Windows.Forms.Form : End Class
 Public Class FrmKISETUBETUTimeSet : Inherits System.Windows.Forms.Form : End Class

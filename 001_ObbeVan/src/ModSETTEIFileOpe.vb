@@ -8,6 +8,9 @@
 '   [KUUCHOUKI] CTLnn   = 1/0   空調子機 nn をデマンド制御する -> G_KUUCHOUKI_CTL(nn)
 '   [KEIHOU]    ONOFnn  = 1/0   子機 nn に警報制御を掛ける     -> G_KEIHOU_ONOF(nn)
 '               RATE1..RATE3 = 0..100  警報 注意/警戒/限界 の制御率(%) -> G_KEIHOU_RATE(1..3)
+'   [YOUBI]     EXEd = 1/0, STARTd / ENDd = HHMM, RATEd = 0..100  曜日 d (0 日..6 土) の曜日制御
+'               -> G_YOUBI_EXE(d), G_YOUBI_START(d), G_YOUBI_END(d), G_YOUBI_RATE(d)
+' 書込み (DoSave...) は設定画面の登録が呼ぶ。キーの形は読込みと同じ。
 '
 ' PROTOCOL.INI (GC_PROTOCOL_INIFILE) — コントローラとの通信条件
 '   [COMMSELECT] TCP = 1 TCP/IP, 0 RS232C                   -> G_TCP
@@ -26,6 +29,10 @@ Module ModSETTEIFile
     Public G_KUUCHOUKI_CTL(89) As Integer
     Public G_KEIHOU_ONOF(89) As Integer
     Public G_KEIHOU_RATE(3) As Integer
+    Public G_YOUBI_EXE(6) As Integer
+    Public G_YOUBI_START() As Integer = {900, 900, 900, 900, 900, 900, 900}
+    Public G_YOUBI_END() As Integer = {1700, 1700, 1700, 1700, 1700, 1700, 1700}
+    Public G_YOUBI_RATE(6) As Integer
 
     ' With ModSETTEIFileOpe ... (ModMain.Init) は式を要するので、オブジェクトとして置く
     Public ModSETTEIFileOpe As New clsSETTEIFileOpe
@@ -82,6 +89,14 @@ Public Class clsSETTEIFileOpe
         Next
     End Sub
 
+    ' Flag(nn) を [sSEC] sKEYnn (nn = 01..GC_NumKOKIMax) に書く
+    Private Sub DoSavePerKOKI(ByVal sSEC As String, ByVal sKEY As String, ByVal Flag() As Integer)
+        Dim sIni As String = DoIniPath()
+        For nn As Integer = 1 To GC_NumKOKIMax
+            KSPDoSetIniString(sSEC, sKEY & nn.ToString("00"), Flag(nn).ToString, sIni)
+        Next
+    End Sub
+
     Public Sub DoReadKOKIExistFlag()
         DoReadPerKOKI("KOKI", "EXIST", G_KOKI_ExistFlag)
     End Sub
@@ -103,6 +118,49 @@ Public Class clsSETTEIFileOpe
         Dim sIni As String = DoIniPath()
         For ii As Integer = 1 To 3
             G_KEIHOU_RATE(ii) = CInt(Val(KSPDoGetIniString("KEIHOU", "RATE" & ii.ToString, G_KEIHOU_RATE(ii).ToString, sIni)))
+        Next
+    End Sub
+
+    Public Sub DoSaveKOKIExistFlag()
+        DoSavePerKOKI("KOKI", "EXIST", G_KOKI_ExistFlag)
+    End Sub
+
+    Public Sub DoSaveONDOKOKIExistFlag()
+        DoSavePerKOKI("ONDOKOKI", "EXIST", G_ONDOKOKI_ExistFlag)
+    End Sub
+
+    Public Sub DoSaveJUNJOControl()
+        DoSavePerKOKI("JUNJO", "ORDER", G_JUNJO_ORDER)
+    End Sub
+
+    Public Sub DoSaveKUUCHOUKIControl()
+        DoSavePerKOKI("KUUCHOUKI", "CTL", G_KUUCHOUKI_CTL)
+    End Sub
+
+    Public Sub DoSaveKEIHOUControl()
+        DoSavePerKOKI("KEIHOU", "ONOF", G_KEIHOU_ONOF)
+        For ii As Integer = 1 To 3
+            KSPDoSetIniString("KEIHOU", "RATE" & ii.ToString, G_KEIHOU_RATE(ii).ToString, DoIniPath())
+        Next
+    End Sub
+
+    Public Sub DoReadYOUBIControl()
+        Dim sIni As String = DoIniPath()
+        For d As Integer = 0 To 6
+            G_YOUBI_EXE(d) = CInt(Val(KSPDoGetIniString("YOUBI", "EXE" & d, G_YOUBI_EXE(d).ToString, sIni)))
+            G_YOUBI_START(d) = CInt(Val(KSPDoGetIniString("YOUBI", "START" & d, G_YOUBI_START(d).ToString, sIni)))
+            G_YOUBI_END(d) = CInt(Val(KSPDoGetIniString("YOUBI", "END" & d, G_YOUBI_END(d).ToString, sIni)))
+            G_YOUBI_RATE(d) = CInt(Val(KSPDoGetIniString("YOUBI", "RATE" & d, G_YOUBI_RATE(d).ToString, sIni)))
+        Next
+    End Sub
+
+    Public Sub DoSaveYOUBIControl()
+        Dim sIni As String = DoIniPath()
+        For d As Integer = 0 To 6
+            KSPDoSetIniString("YOUBI", "EXE" & d, G_YOUBI_EXE(d).ToString, sIni)
+            KSPDoSetIniString("YOUBI", "START" & d, G_YOUBI_START(d).ToString("0000"), sIni)
+            KSPDoSetIniString("YOUBI", "END" & d, G_YOUBI_END(d).ToString("0000"), sIni)
+            KSPDoSetIniString("YOUBI", "RATE" & d, G_YOUBI_RATE(d).ToString, sIni)
         Next
     End Sub
 

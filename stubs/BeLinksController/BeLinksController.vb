@@ -125,6 +125,16 @@ Module ModController
                     sRep &= "," & (t * 10).ToString("0")
                 Next
                 reps.Add(sRep)
+            Case "JGOY"         '時刻合わせ: 以後の応答の日付・時刻はこの時計
+                Dim dt As Date
+                If f.Length > 2 AndAlso Date.TryParseExact(f(1) & " " & f(2), "yyyy/MM/dd HH:mm:ss", Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, dt) Then
+                    Loc_ClockOffset = dt - Date.Now
+                    reps.Add(DoKeep(f(0), sReq))
+                Else
+                    reps.Add("NAK,JGOY,format")
+                End If
+            Case "E101XA", "AL2ON", "AL2PC", "JNJO", "KOKI", "YBEX", "YBDT"    '設定 (ModBeLinksProtocol の先頭)
+                reps.Add(DoKeep(f(0), sReq))
             Case "SIMLOAD"      'この代替品だけのコマンド: 模擬負荷(kW)を変える
                 Loc_Load = Val(f(1))
                 reps.Add(DoKeep(f(0), sReq))
