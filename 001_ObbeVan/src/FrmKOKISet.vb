@@ -14,6 +14,7 @@ Public Class FrmKOKISet
         ModSETTEIFileOpe.DoReadKOKIExistFlag()
         ModSETTEIFileOpe.DoReadONDOKOKIExistFlag()
         Loc_txtNum = DoMakeInputRows(pnlMain, 4, {If(G_Language = 0, "空調機台数", "AC units")}, {""}, 2, "")
+        Loc_txtNum(0, 0).Name = "txtNumAC"
         Loc_txtNum(0, 0).Text = G_NumKOKI.ToString
         Loc_txt = DoMakeInputRows(pnlMain, 44, sRows, If(G_Language = 0, {"空調", "温度"}, {"AC", "Temp."}), 1, If(G_Language = 0, "0:無 1:有", "0:None 1:Exists"))
         For r As Integer = 0 To GC_NumKOKIMax - 1
