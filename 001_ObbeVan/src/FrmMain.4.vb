@@ -471,6 +471,7 @@ Partial Public Class FrmMain
 
         ' The demand variables are reset before every open, for both TCP and serial.
         Call DoDMDVarInit()
+        G_SendRoutineEnableFlag = 1
 
         ' G_TCP alone decides between a TCP and a serial open.
         If (G_TCP = True) Then

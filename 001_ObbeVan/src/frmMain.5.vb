@@ -382,8 +382,8 @@ Partial Public Class FrmMain
 
     ''' <summary>
     ''' Equal connect and disconnect times turn the schedule off. Disconnect is checked before
-    ''' connect. The buttons are clicked only while enabled, so repeated events in the same minute
-    ''' do not re-click once the state has changed.
+    ''' connect. The buttons' handlers are called only while the button is enabled (PerformClick does
+    ''' nothing while the panel is hidden), so repeated events in the same minute do not re-click.
     ''' </summary>
     Private Sub txtEVENTCheckConDiscon_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtEVENTCheckConDiscon.TextChanged
         Dim intHH As Integer
@@ -406,13 +406,13 @@ Partial Public Class FrmMain
         If G_AutoDisConnHOUR = intHH And G_AutoDisConnMINU = intMM Then
             '切断時間
             If BtnRSClose.Enabled Then
-                BtnRSClose.PerformClick()
+                Call BtnRSClose_Click(sender, e)
             End If
         End If
         If G_AutoConnectHOUR = intHH And G_AutoConnectMINU = intMM Then
             '接続時間
             If BtnRSOpen.Enabled Then
-                BtnRSOpen.PerformClick()
+                Call BtnRSOpen_Click(sender, e)
             End If
         End If
         txtEVENTCheckConDiscon.Text = ""
@@ -836,7 +836,7 @@ Partial Public Class FrmMain
     End Sub
 
 
-    Private Sub picGraph_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+    Private Sub picGraph_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles picGraph.Paint
 
         If picGraph.Visible Then
             clsGraph.DrawGraphDmdWatch(picGraph, e)

@@ -104,7 +104,6 @@ Module ModController
                 Loc_LastALF = alf
             Case "ALMSTOP"
                 Loc_AckLevel = lv
-                Loc_LastALF = 0
                 reps.Add("S," & DoDemandFields(0))
             Case "E101RS"
                 Dim sRep As String = "E101WS," & f(1)
