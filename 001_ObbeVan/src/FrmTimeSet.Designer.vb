@@ -67,7 +67,7 @@ Partial Class FrmTimeSet
         Me.lblPC.ForeColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
         Me.lblPC.Location = New System.Drawing.Point(11, 16)
         Me.lblPC.Name = "lblPC"
-        Me.lblPC.Size = New System.Drawing.Size(360, 24)
+        Me.lblPC.AutoSize = True
         Me.lblPC.Text = "パソコンの時刻"
         '
         'lblPCTime
