@@ -85,7 +85,6 @@ Public Class FrmGetDataParaSet : Inherits System.Windows.Forms.Form : End Class
 Public Class FrmMasClient : Inherits System.Windows.Forms.Form : End Class
 Public Class FrmMasGroup : Inherits System.Windows.Forms.Form : End Class
 Public Class FrmMasChannel : Inherits System.Windows.Forms.Form : End Class
-' Issue: Controller settings: time set, AC control, alarm control, order control, slave units, weekday control
 ' Issue: Seasonal control settings: season zones, time zones, control rates, and their simple screens
 Public Class FrmKISETUTAISet : Inherits System.Windows.Forms.Form : End Class
 Public Class FrmKISETUBETUTimeSet : Inherits System.Windows.Forms.Form : End Class
