@@ -69,15 +69,6 @@ Public Class FrmAlarmOptionSet : Inherits System.Windows.Forms.Form : End Class
 Public Class FrmMailBaseInfSet : Inherits System.Windows.Forms.Form : End Class
 Public Class FrmSENDTO : Inherits System.Windows.Forms.Form : End Class
 Public Class FrmSendTestMail : Inherits System.Windows.Forms.Form : End Class
-' Issue: Controller settings: time set, AC control, alarm control, order control, slave units, weekday control
-Public Class FrmTimeSet : Inherits System.Windows.Forms.Form : End Class
-Public Class FrmKUUCHOUKIONOF : Inherits System.Windows.Forms.Form : End Class
-Public Class FrmKEIHOUCTLOnOF : Inherits System.Windows.Forms.Form : End Class
-Public Class FrmKEIHOUControlPercent : Inherits System.Windows.Forms.Form : End Class
-Public Class FrmJUNJOCONTROL : Inherits System.Windows.Forms.Form : End Class
-Public Class FrmKOKISet : Inherits System.Windows.Forms.Form : End Class
-Public Class FrmYOUBICTLEXESET : Inherits System.Windows.Forms.Form : End Class
-Public Class FrmYOUBICTLSET : Inherits System.Windows.Forms.Form : End Class
 ' Issue: Seasonal control settings: season zones, time zones, control rates, and their simple screens
 Public Class FrmKISETUTAISet : Inherits System.Windows.Forms.Form : End Class
 Public Class FrmKISETUBETUTimeSet : Inherits System.Windows.Forms.Form : End Class

@@ -104,7 +104,6 @@ Module ModController
                 Loc_LastALF = alf
             Case "ALMSTOP"
                 Loc_AckLevel = lv
-                Loc_LastALF = 0
                 reps.Add("S," & DoDemandFields(0))
             Case "E101RS"
                 Dim sRep As String = "E101WS," & f(1)
@@ -127,6 +126,16 @@ Module ModController
                 reps.Add(sRep)
             Case "E101GL", "GTMD", "GTRK"   '蓄積データ (ControllerData.vb)
                 DoAnswerData(f, DoNow(), Loc_Load, Loc_NumAC, reps)
+            Case "JGOY"         '時刻合わせ: 以後の応答の日付・時刻はこの時計
+                Dim dt As Date
+                If f.Length > 2 AndAlso Date.TryParseExact(f(1) & " " & f(2), "yyyy/MM/dd HH:mm:ss", Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, dt) Then
+                    Loc_ClockOffset = dt - Date.Now
+                    reps.Add(DoKeep(f(0), sReq))
+                Else
+                    reps.Add("NAK,JGOY,format")
+                End If
+            Case "E101XA", "AL2ON", "AL2PC", "JNJO", "KOKI", "YBEX", "YBDT"    '設定 (ModBeLinksProtocol の先頭)
+                reps.Add(DoKeep(f(0), sReq))
             Case "SIMLOAD"      'この代替品だけのコマンド: 模擬負荷(kW)を変える
                 Loc_Load = Val(f(1))
                 reps.Add(DoKeep(f(0), sReq))
