@@ -202,47 +202,6 @@ Module ModMEWTOCOL
     End Function
 End Module
 
-' ===== Issue: Alarms: PC alarm check, sound, UDP notice, alarm mail, and the alarm and mail dialogs =====
-Module ModAlarmCheck
-    Public Class clsAlarmCheck
-        Public Sub DoAlarmCheck_Init()
-        End Sub
-        Public Function DoAlarmCheck_SetAndCheckVal(ByVal dblVDM As Double, ByVal dblVYS As Double) As Integer
-            Return 0
-        End Function
-        Public Function DoAlarmCheck_RetAlarmFlag() As Integer
-            Return 0
-        End Function
-    End Class
-    Public G_AlarmCheck As New clsAlarmCheck
-    Public G_CHUUIKW As Double
-    Public G_KEIKAIKW As Double
-    Public G_GENKAIKW As Double
-    Public G_CHUUIEXEMM As Integer
-    Public G_KEIKAIEXEMM As Integer
-    Public G_GENKAISTOPMM As Integer
-    Public G_KEIHOUENDMM As Integer
-    Public G_OYAKIALARMMAILONOFF As Integer
-    Public G_PCALARMMAILONOFF As Integer
-    Public G_OYATITLE As String = ""
-    Public G_PCTITLE As String = ""
-    Public G_ALARM1_TITLE As String = ""
-    Public G_ALARM2_TITLE As String = ""
-    Public G_ALARM3_TITLE As String = ""
-    Public Function DoRetAlarmTypeFromNo(ByVal intAlarmNo As Integer) As String
-        Return ""
-    End Function
-    Public Sub DoReadMailBaseInf()
-    End Sub
-    Public Function DoSendMail_ByAlarm(ByVal intAlarmNo As Integer, ByVal dblVDM As Double, ByVal dblVYS As Double) As String
-        Return ""
-    End Function
-    Public Sub DoUDPSendAlarmInit()
-    End Sub
-    Public Sub DoUDPSendAlarm(ByVal intAlarmNo As Integer)
-    End Sub
-End Module
-
 ' ===== Issue: Data acquisition from the controller: demand, eco and temperature data, daily and monthly automatic reads =====
 Module ModBeLinksFileECO
     Public G_BeLinksFileBuf(100) As String
@@ -257,11 +216,6 @@ End Module
 Public Class FrmCommSelect : Inherits System.Windows.Forms.Form : End Class
 Public Class FrmLANSet : Inherits System.Windows.Forms.Form : End Class
 Public Class FrmCOMMPORTSet : Inherits System.Windows.Forms.Form : End Class
-' Issue: Alarms: PC alarm check, sound, UDP notice, alarm mail, and the alarm and mail dialogs
-Public Class FrmAlarmOptionSet : Inherits System.Windows.Forms.Form : End Class
-Public Class FrmMailBaseInfSet : Inherits System.Windows.Forms.Form : End Class
-Public Class FrmSENDTO : Inherits System.Windows.Forms.Form : End Class
-Public Class FrmSendTestMail : Inherits System.Windows.Forms.Form : End Class
 ' Issue: Basic, display and comm-base settings, masters, multi-group
 Public Class FrmBaseInfSet : Inherits System.Windows.Forms.Form : End Class
 Public Class FrmDispBaseInfSet : Inherits System.Windows.Forms.Form : End Class
