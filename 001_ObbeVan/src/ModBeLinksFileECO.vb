@@ -71,6 +71,41 @@ Module ModBeLinksFileECO
         Return sMyfullpath
     End Function
 
+    '************************************************************************************************
+    '	機能			: 日毎エコファイルの30分枠ごとの電力量[kWh] dblKWh(0〜47)
+    '	返り値			: 0=正常 -1=ファイル無し その他<0=ファイル異常（DoTempCheckDataFile(2, …)の値）
+    '************************************************************************************************
+    Public Function DoReadBeLinksFileECOKWh(ByVal intYear As Integer, ByVal intMonth As Integer, ByVal intDay As Integer, _
+                                            ByVal intCHNo As Integer, ByRef dblKWh() As Double) As Integer
+        Dim sFullPath As String = DoMakeBeLinksFileFullPathECO(intYear, intMonth, intDay, intCHNo)
+        ReDim dblKWh(47)
+        Dim intRtn As Integer = DoTempCheckDataFile(2, sFullPath)
+        If intRtn <> 0 Then
+            Return intRtn
+        End If
+        DoReadBeLinksFileTEMP(sFullPath)    'TEMPと同じ49行の形
+        For ii As Integer = 2 To G_BeLinksFileBufCnt
+            Dim sWork() As String = G_BeLinksFileBuf(ii).Split(Convert.ToChar(vbTab))
+            dblKWh(ii - 2) = (Val(sWork(2)) + Val(sWork(3)) + Val(sWork(4)) + Val(sWork(5))) / 100
+        Next
+        Return 0
+    End Function
+
+    ' 月の日毎の電力量[kWh] dblDayKWh(1〜月末日)（正常なファイルの無い日は0）。返り値: データのあった日数
+    Public Function DoReadBeLinksFileECOMonthKWh(ByVal intYear As Integer, ByVal intMonth As Integer, ByVal intCHNo As Integer, _
+                                                 ByRef dblDayKWh() As Double) As Integer
+        Dim dblKWh() As Double = Nothing
+        Dim intCnt As Integer = 0
+        ReDim dblDayKWh(Date.DaysInMonth(intYear, intMonth))
+        For intDay As Integer = 1 To Date.DaysInMonth(intYear, intMonth)
+            If DoReadBeLinksFileECOKWh(intYear, intMonth, intDay, intCHNo, dblKWh) = 0 Then
+                dblDayKWh(intDay) = dblKWh.Sum()
+                intCnt += 1
+            End If
+        Next
+        Return intCnt
+    End Function
+
     ' 履歴番号(GC_IF_RIREKI_JOB1〜4)の履歴ファイル
     Public Function DoMakeBeLinksFileFullPathRIREKI(ByVal intJobNo As Integer) As String
         Select Case intJobNo
