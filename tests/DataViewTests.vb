@@ -30,7 +30,7 @@ Public Class DataViewTests
 
     ' A day file as DoTempCheckDataFile checks it (temperature, and eco in EC1): header "YY/MM/DD",
     ' 48 half hours of four values.
-    Private Shared Function DoWriteTempFile(ByVal d As Date, ByVal intCH As Integer, Optional ByVal sPath As String = Nothing) As String
+    Friend Shared Function DoWriteTempFile(ByVal d As Date, ByVal intCH As Integer, Optional ByVal sPath As String = Nothing) As String
         sPath = If(sPath, DoMakeBeLinksFileFullPathTEMP(d.Year, d.Month, d.Day, intCH))
         KSPDoMakeCascadeDir2MakeFile2(sPath)
         Dim Lines As New List(Of String) From {d.ToString("yy\/MM\/dd")}
@@ -60,7 +60,7 @@ Public Class DataViewTests
     End Sub
 
     ' Clicks FrmMain's menu item; act runs on the dialog T once it is shown, then it is closed.
-    Private Shared Function DoOnDialog(Of T As Form)(ByVal item As ToolStripItem, ByVal act As Action(Of T)) As List(Of String)
+    Friend Shared Function DoOnDialog(Of T As Form)(ByVal item As ToolStripItem, ByVal act As Action(Of T)) As List(Of String)
         Dim Err As Exception = Nothing
         Dim tmr As New Timer With {.Interval = 100}
         AddHandler tmr.Tick, Sub()

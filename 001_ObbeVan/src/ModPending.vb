@@ -29,6 +29,3 @@ Public Class FrmKISETUBETUTimeSet : Inherits System.Windows.Forms.Form : End Cla
 Public Class FrmKISETUBETUTimeSetSimple : Inherits System.Windows.Forms.Form : End Class
 Public Class FrmKISETUBETUControl : Inherits System.Windows.Forms.Form : End Class
 Public Class FrmKISETUBETUControlSimple : Inherits System.Windows.Forms.Form : End Class
-' Issue: CH comparison graph, eco-data analysis and the monthly mail
-Public Class FrmEcoGraph : Inherits System.Windows.Forms.Form : End Class
-Public Class FrmAnalyzeEcoData : Inherits System.Windows.Forms.Form : End Class
