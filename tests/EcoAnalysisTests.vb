@@ -28,6 +28,7 @@ Public Class EcoAnalysisTests
         Directory.Delete(Loc_Dir, True)
         File.Delete(Loc_MasFile)
         G_IF_MONTHLYMAIL = 0
+        G_NumKOKI = 10
         G_SMTPServer = "" : G_SMTPPort = 25 : G_MailFrom = ""
         For i As Integer = 1 To GC_SENDTO_MAX
             G_SendTo(i) = ""
