@@ -667,6 +667,9 @@ Partial Public Class FrmMain
             LoctmrBeLinksRECVCnt = 0
         End If
 
+        ' Mono は SerialPort.DataReceived を起こさないので、着いたバイトをここから受信処理へ渡す
+        If Type.GetType("Mono.Runtime") IsNot Nothing AndAlso SerialPortBeLinks.IsOpen AndAlso SerialPortBeLinks.BytesToRead > 0 Then SerialPortBeLinks_DataReceived(SerialPortBeLinks, Nothing)
+
         '通信タイムアウトカウント
         If (G_ProtocolResult.DoGetBeLinksTimeOut() > 0) Then
             Call G_ProtocolResult.DoDecrementBeLinksTimeOut()
