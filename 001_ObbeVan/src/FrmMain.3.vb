@@ -588,7 +588,7 @@ Partial Public Class FrmMain
     '*******************************************
     '*通信選択コンボボックスの選択orRS232C
     '*******************************************
-    Private Sub DoSelectTCPRS232C()
+    Private Sub DoSelectTCPRS232C() Handles cmbTCPRS232C.SelectedIndexChanged
 
 
         If cmbTCPRS232C.SelectedIndex = 0 Then

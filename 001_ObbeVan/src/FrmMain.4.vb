@@ -86,7 +86,7 @@ Partial Public Class FrmMain
             If (BtnRSClose.Enabled = True) Then
                 ' The close goes through the button only when it is enabled. If no link is open,
                 ' nothing is closed and only the type changes.
-                BtnRSClose.PerformClick()
+                Call BtnRSClose_Click(sender, e)
             End If
 
             G_TCP = G_IF_TCP
@@ -367,7 +367,7 @@ Partial Public Class FrmMain
             '現在のＳＣＩ、ＴＣＰはクローズする。
 
             If (BtnRSClose.Enabled = True) Then
-                BtnRSClose.PerformClick()
+                Call BtnRSClose_Click(sender, e)
             End If
 
             G_TCP = G_IF_TCP
@@ -407,25 +407,25 @@ Partial Public Class FrmMain
         End If
 
         ' The licence check runs here and again inside BtnRSOpen_Click. When the Open button is
-        ' hidden, PerformClick would do nothing, so DoConnectProc is called directly.
+        ' hidden, PerformClick would do nothing, so its handler is called directly.
         If BtnRSOpen.Visible = True Then
             If BtnRSOpen.Enabled = True Then
                 BtnRSOpen.PerformClick()
             End If
         Else
-            Call DoConnectProc()
+            Call BtnRSOpen_Click(sender, e)
         End If
     End Sub
 
     Private Sub 切断ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 切断ToolStripMenuItem.Click
-        ' When the Close button is hidden, DoCloseProc is called directly, with no check that a
+        ' When the Close button is hidden, its handler is called directly, with no check that a
         ' link is open.
         If BtnRSClose.Visible = True Then
             If BtnRSClose.Enabled = True Then
                 BtnRSClose.PerformClick()
             End If
         Else
-            Call DoCloseProc()
+            Call BtnRSClose_Click(sender, e)
         End If
     End Sub
 

@@ -60,10 +60,6 @@ Module ModAlarmCheck
 End Module
 
 ' ===== Pending forms, each under its issue =====
-' Issue: The controller over RS-232C, and the link settings dialogs
-Public Class FrmCommSelect : Inherits System.Windows.Forms.Form : End Class
-Public Class FrmLANSet : Inherits System.Windows.Forms.Form : End Class
-Public Class FrmCOMMPORTSet : Inherits System.Windows.Forms.Form : End Class
 ' Issue: Alarms: PC alarm check, sound, UDP notice, alarm mail, and the alarm and mail dialogs
 Public Class FrmAlarmOptionSet : Inherits System.Windows.Forms.Form : End Class
 Public Class FrmMailBaseInfSet : Inherits System.Windows.Forms.Form : End Class

@@ -131,13 +131,13 @@ Partial Public Class FrmMain
             Dim blnOpen As Boolean = IsOpen()
             If blnOpen Then
                 If BtnRSClose.Enabled Then
-                    BtnRSClose.PerformClick()
+                    Call BtnRSClose_Click(BtnRSClose, EventArgs.Empty)
                 End If
             End If
         End If
     End Sub
     Private Sub subCOMMPORTSet()
-        Dim frmDemRead = New FrmCOMMPORTSet
+        Dim frmDemRead = New FrmBaseInfSet2
         frmDemRead.ShowDialog()
         frmDemRead.Dispose()
         txtRSComm.Text = G_ConnectRS232C_Port
