@@ -19,10 +19,6 @@ Module ModMEWTOCOL
 End Module
 
 ' ===== Pending forms, each under its issue =====
-' Issue: The controller over RS-232C, and the link settings dialogs
-Public Class FrmCommSelect : Inherits System.Windows.Forms.Form : End Class
-Public Class FrmLANSet : Inherits System.Windows.Forms.Form : End Class
-Public Class FrmCOMMPORTSet : Inherits System.Windows.Forms.Form : End Class
 ' Issue: Seasonal control settings: season zones, time zones, control rates, and their simple screens
 Public Class FrmKISETUTAISet : Inherits System.Windows.Forms.Form : End Class
 Public Class FrmKISETUBETUTimeSet : Inherits System.Windows.Forms.Form : End Class
