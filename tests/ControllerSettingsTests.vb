@@ -33,7 +33,7 @@ Public Class ControllerSettingsTests
         If Loc_MainIniText Is Nothing Then File.Delete(Loc_MainIni) Else File.WriteAllText(Loc_MainIni, Loc_MainIniText)
     End Sub
 
-    Private Function DoQueued() As List(Of String)
+    Friend Shared Function DoQueued() As List(Of String)
         Dim lst As New List(Of String)
         Do While DoRetQueueCntBeLinksCMDREQ() > 0
             lst.Add(DoGetQueueBeLinksCMDREQ())
@@ -43,11 +43,11 @@ Public Class ControllerSettingsTests
     Private Function DoIni(ByVal sSec As String, ByVal sKey As String) As String
         Return KSPDoGetIniString(sSec, sKey, "-", Loc_Ini)
     End Function
-    Private Function DoField(ByVal frm As Form, ByVal sName As String) As TextBox
+    Friend Shared Function DoField(ByVal frm As Form, ByVal sName As String) As TextBox
         Return CType(frm.Controls.Find("txt" & sName, True).Single(), TextBox)
     End Function
     ' Shows frm, types the values ("row_col=text") and presses the button; returns the messages.
-    Private Function DoPress(ByVal frm As Form, ByVal sButton As String, ByVal ParamArray sVals() As String) As List(Of String)
+    Friend Shared Function DoPress(ByVal frm As Form, ByVal sButton As String, ByVal ParamArray sVals() As String) As List(Of String)
         If Not frm.Visible Then frm.Show()
         For Each s As String In sVals
             DoField(frm, s.Split("="c)(0)).Text = s.Split("="c)(1)
@@ -55,25 +55,25 @@ Public Class ControllerSettingsTests
         Return TestUi.DoAnswerMessageBoxes(Sub() CType(frm.Controls.Find(sButton, True).Single(), Button).PerformClick())
     End Function
     ' A wrong entry: one message, the dialog stays open, nothing saved or queued.
-    Private Sub DoCheckRefused(ByVal frm As Form, ByVal sMsg As String, ByVal ParamArray sVals() As String)
+    Friend Shared Sub DoCheckRefused(ByVal frm As Form, ByVal sMsg As String, ByVal ParamArray sVals() As String)
         Dim msgs = DoPress(frm, "btnOK", sVals)
         Assert.Equal({sMsg}, msgs)
         Assert.False(frm.IsDisposed)
         Assert.Empty(DoQueued())
     End Sub
     ' 登録 with good values: closed, the one command queued.
-    Private Sub DoCheckRegistered(ByVal frm As Form, ByVal sCmd As String, ByVal ParamArray sVals() As String)
+    Friend Shared Sub DoCheckRegistered(ByVal frm As Form, ByVal sCmd As String, ByVal ParamArray sVals() As String)
         Assert.Empty(DoPress(frm, "btnOK", sVals))
         Assert.True(frm.IsDisposed)
         Assert.Equal({sCmd}, DoQueued())
     End Sub
     ' 戻る after a change: closed, nothing queued.
-    Private Sub DoCheckCancelled(ByVal frm As Form, ByVal ParamArray sVals() As String)
+    Friend Shared Sub DoCheckCancelled(ByVal frm As Form, ByVal ParamArray sVals() As String)
         Assert.Empty(DoPress(frm, "btnCancel", sVals))
         Assert.True(frm.IsDisposed)
         Assert.Empty(DoQueued())
     End Sub
-    Private Const C_WRONG As String = "入力データが間違っています。"
+    Friend Const C_WRONG As String = "入力データが間違っています。"
 
     <Fact>
     Public Sub TimeSet_SendsPCClock()

@@ -16,20 +16,10 @@ Public Class FrmYOUBICTLSET
         Next
     End Sub
     Private Function DoGetScreen() As Integer
+        If DoGetTimeBands(Loc_txt, Loc_Data) <> 0 Then Return -1
         For r As Integer = 0 To 6
-            For c As Integer = 0 To 2
-                '/// 時刻は HHMM(0000～2400、分は 59 まで)、制御率は 0～100
-                Loc_Data(r, c) = DoGetFieldInt(Loc_txt(r, c), 0, If(c < 2, 2400, 100))
-                If Loc_Data(r, c) < 0 Then Return -1
-                If c < 2 And Loc_Data(r, c) Mod 100 > 59 Then
-                    DoErrMessage(Loc_txt(r, c), "入力データが間違っています。", "Input data is wrong.")
-                    Return -1
-                End If
-            Next
-            If Loc_Data(r, 1) <= Loc_Data(r, 0) Then
-                DoErrMessage(Loc_txt(r, 1), "終了時刻が開始時刻より前です。", "The end is before the start.")
-                Return -1
-            End If
+            Loc_Data(r, 2) = DoGetFieldInt(Loc_txt(r, 2), 0, 100)
+            If Loc_Data(r, 2) < 0 Then Return -1
         Next
         Return 0
     End Function

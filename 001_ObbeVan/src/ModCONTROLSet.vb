@@ -71,6 +71,27 @@ Module ModCONTROLSet
         DoErrMessage(t, "入力データが間違っています。", "Input data is wrong.")
         Return -1
     End Function
+    ''' <summary>
+    ''' txt(r, 0) / txt(r, 1) を各行の開始・終了 HHMM(0000～2400、分は 59 まで、終了は開始より後)として
+    ''' intData(r, 0) / intData(r, 1) に読む。間違いはメッセージを出してその欄に移り、-1 を返す。
+    ''' </summary>
+    Public Function DoGetTimeBands(ByVal txt(,) As TextBox, ByVal intData(,) As Integer) As Integer
+        For r As Integer = 0 To txt.GetLength(0) - 1
+            For c As Integer = 0 To 1
+                intData(r, c) = DoGetFieldInt(txt(r, c), 0, 2400)
+                If intData(r, c) < 0 Then Return -1
+                If intData(r, c) Mod 100 > 59 Then
+                    DoErrMessage(txt(r, c), "入力データが間違っています。", "Input data is wrong.")
+                    Return -1
+                End If
+            Next
+            If intData(r, 1) <= intData(r, 0) Then
+                DoErrMessage(txt(r, 1), "終了時刻が開始時刻より前です。", "The end is before the start.")
+                Return -1
+            End If
+        Next
+        Return 0
+    End Function
     Public Sub DoErrMessage(ByVal t As Control, ByVal sMsgJP As String, ByVal sMsgEN As String)
         MsgBox(If(G_Language = 0, sMsgJP, sMsgEN), MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, t.FindForm().Text)
         t.Focus()
@@ -90,6 +111,14 @@ Module ModCONTROLSet
     ''' <summary>曜日の見出し(0:日～6:土、DayOfWeek の順)。</summary>
     Public Function DoRetYOUBINames() As String()
         Return If(G_Language = 0, {"日曜", "月曜", "火曜", "水曜", "木曜", "金曜", "土曜"}, {"Sun", "Mon", "Tue", "Wed", "Thu", "Fri", "Sat"})
+    End Function
+    ''' <summary>季節の見出し(1 夏季, 2 中間期, 3 冬季 の順)。</summary>
+    Public Function DoRetKISETUNames() As String()
+        Return If(G_Language = 0, {"夏季", "中間期", "冬季"}, {"Summer", "Middle", "Winter"})
+    End Function
+    ''' <summary>季節別の時間帯 b (1～3) の見出し。</summary>
+    Public Function DoRetBandName(ByVal b As Integer) As String
+        Return If(G_Language = 0, "時間帯", "Zone") & b
     End Function
 
 #Region "親機へ送るコマンド (形式は ModBeLinksProtocol の先頭)"
@@ -116,6 +145,15 @@ Module ModCONTROLSet
     End Function
     Public Function DoMakeCMD_YBDT() As String
         Return "YBDT," & String.Join(",", Enumerable.Range(0, 7).Select(Function(i) G_YOUBI_START(i).ToString("0000") & "," & G_YOUBI_END(i).ToString("0000") & "," & G_YOUBI_RATE(i)))
+    End Function
+    Public Function DoMakeCMD_KSTA() As String
+        Return "KSTA," & String.Join(",", G_KISETU_MONTH.Skip(1))
+    End Function
+    Public Function DoMakeCMD_KSTM() As String
+        Return "KSTM," & String.Join(",", Enumerable.Range(0, 9).Select(Function(i) G_KISETU_START(i).ToString("0000") & "," & G_KISETU_END(i).ToString("0000")))
+    End Function
+    Public Function DoMakeCMD_KSPC() As String
+        Return "KSPC," & String.Join(",", G_KISETU_RATE)
     End Function
     ''' <summary>Flag(intFrom)～Flag(intTo) を 0/1 の並び(1文字ずつ)にする。</summary>
     Private Function DoRetFlagText(ByVal intFlag() As Integer, ByVal intFrom As Integer, ByVal intTo As Integer) As String

@@ -69,12 +69,6 @@ Public Class FrmAlarmOptionSet : Inherits System.Windows.Forms.Form : End Class
 Public Class FrmMailBaseInfSet : Inherits System.Windows.Forms.Form : End Class
 Public Class FrmSENDTO : Inherits System.Windows.Forms.Form : End Class
 Public Class FrmSendTestMail : Inherits System.Windows.Forms.Form : End Class
-' Issue: Seasonal control settings: season zones, time zones, control rates, and their simple screens
-Public Class FrmKISETUTAISet : Inherits System.Windows.Forms.Form : End Class
-Public Class FrmKISETUBETUTimeSet : Inherits System.Windows.Forms.Form : End Class
-Public Class FrmKISETUBETUTimeSetSimple : Inherits System.Windows.Forms.Form : End Class
-Public Class FrmKISETUBETUControl : Inherits System.Windows.Forms.Form : End Class
-Public Class FrmKISETUBETUControlSimple : Inherits System.Windows.Forms.Form : End Class
 ' Issue: Raw data and history display, CSV export
 Public Class FrmCalenderSelectDMD : Inherits System.Windows.Forms.Form : End Class
 Public Class FrmCalenderSelect : Inherits System.Windows.Forms.Form : End Class

@@ -10,6 +10,9 @@
 '               RATE1..RATE3 = 0..100  警報 注意/警戒/限界 の制御率(%) -> G_KEIHOU_RATE(1..3)
 '   [YOUBI]     EXEd = 1/0, STARTd / ENDd = HHMM, RATEd = 0..100  曜日 d (0 日..6 土) の曜日制御
 '               -> G_YOUBI_EXE(d), G_YOUBI_START(d), G_YOUBI_END(d), G_YOUBI_RATE(d)
+'   [KISETU]    MONTHm = 1..3   月 m (1..12) の季節 1 夏季/2 中間期/3 冬季 -> G_KISETU_MONTH(m)
+'               STARTsb / ENDsb = HHMM, RATEsb = 0..100  季節 s (1..3) の時間帯 b (1..3) と制御率(%)
+'               -> G_KISETU_START(i), G_KISETU_END(i), G_KISETU_RATE(i)  i = (s-1)*3 + (b-1)
 ' 書込み (DoSave...) は設定画面の登録が呼ぶ。キーの形は読込みと同じ。
 '
 ' PROTOCOL.INI (GC_PROTOCOL_INIFILE) — コントローラとの通信条件
@@ -33,6 +36,10 @@ Module ModSETTEIFile
     Public G_YOUBI_START() As Integer = {900, 900, 900, 900, 900, 900, 900}
     Public G_YOUBI_END() As Integer = {1700, 1700, 1700, 1700, 1700, 1700, 1700}
     Public G_YOUBI_RATE(6) As Integer
+    Public G_KISETU_MONTH() As Integer = {0, 3, 3, 3, 2, 2, 2, 1, 1, 1, 2, 2, 3}
+    Public G_KISETU_START() As Integer = {900, 1300, 1700, 900, 1300, 1700, 900, 1300, 1700}
+    Public G_KISETU_END() As Integer = {1200, 1700, 2200, 1200, 1700, 2200, 1200, 1700, 2200}
+    Public G_KISETU_RATE(8) As Integer
 
     ' With ModSETTEIFileOpe ... (ModMain.Init) は式を要するので、オブジェクトとして置く
     Public ModSETTEIFileOpe As New clsSETTEIFileOpe
@@ -161,6 +168,32 @@ Public Class clsSETTEIFileOpe
             KSPDoSetIniString("YOUBI", "START" & d, G_YOUBI_START(d).ToString("0000"), sIni)
             KSPDoSetIniString("YOUBI", "END" & d, G_YOUBI_END(d).ToString("0000"), sIni)
             KSPDoSetIniString("YOUBI", "RATE" & d, G_YOUBI_RATE(d).ToString, sIni)
+        Next
+    End Sub
+
+    Public Sub DoReadKISETUControl()
+        Dim sIni As String = DoIniPath()
+        For m As Integer = 1 To 12
+            G_KISETU_MONTH(m) = CInt(Val(KSPDoGetIniString("KISETU", "MONTH" & m, G_KISETU_MONTH(m).ToString, sIni)))
+        Next
+        For i As Integer = 0 To 8
+            Dim sb As String = (i \ 3 + 1) & (i Mod 3 + 1)
+            G_KISETU_START(i) = CInt(Val(KSPDoGetIniString("KISETU", "START" & sb, G_KISETU_START(i).ToString, sIni)))
+            G_KISETU_END(i) = CInt(Val(KSPDoGetIniString("KISETU", "END" & sb, G_KISETU_END(i).ToString, sIni)))
+            G_KISETU_RATE(i) = CInt(Val(KSPDoGetIniString("KISETU", "RATE" & sb, G_KISETU_RATE(i).ToString, sIni)))
+        Next
+    End Sub
+
+    Public Sub DoSaveKISETUControl()
+        Dim sIni As String = DoIniPath()
+        For m As Integer = 1 To 12
+            KSPDoSetIniString("KISETU", "MONTH" & m, G_KISETU_MONTH(m).ToString, sIni)
+        Next
+        For i As Integer = 0 To 8
+            Dim sb As String = (i \ 3 + 1) & (i Mod 3 + 1)
+            KSPDoSetIniString("KISETU", "START" & sb, G_KISETU_START(i).ToString("0000"), sIni)
+            KSPDoSetIniString("KISETU", "END" & sb, G_KISETU_END(i).ToString("0000"), sIni)
+            KSPDoSetIniString("KISETU", "RATE" & sb, G_KISETU_RATE(i).ToString, sIni)
         Next
     End Sub
 

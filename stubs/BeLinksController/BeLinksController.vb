@@ -134,7 +134,7 @@ Module ModController
                 Else
                     reps.Add("NAK,JGOY,format")
                 End If
-            Case "E101XA", "AL2ON", "AL2PC", "JNJO", "KOKI", "YBEX", "YBDT"    '設定 (ModBeLinksProtocol の先頭)
+            Case "E101XA", "AL2ON", "AL2PC", "JNJO", "KOKI", "YBEX", "YBDT", "KSTA", "KSTM", "KSPC"    '設定 (ModBeLinksProtocol の先頭)
                 reps.Add(DoKeep(f(0), sReq))
             Case "SIMLOAD"      'この代替品だけのコマンド: 模擬負荷(kW)を変える
                 Loc_Load = Val(f(1))
