@@ -40,7 +40,7 @@ Partial Class FrmKISETUTAISet
         Me.btnOK.BackColor = System.Drawing.Color.Red
         Me.btnOK.Font = New System.Drawing.Font("ＭＳ ゴシック", 18.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
         Me.btnOK.ForeColor = System.Drawing.Color.White
-        Me.btnOK.Location = New System.Drawing.Point(179, 453)
+        Me.btnOK.Location = New System.Drawing.Point(299, 453)
         Me.btnOK.Name = "btnOK"
         Me.btnOK.Size = New System.Drawing.Size(118, 35)
         Me.btnOK.TabIndex = 1
@@ -54,7 +54,7 @@ Partial Class FrmKISETUTAISet
         Me.pnlMain.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.pnlMain.Location = New System.Drawing.Point(0, 0)
         Me.pnlMain.Name = "pnlMain"
-        Me.pnlMain.Size = New System.Drawing.Size(300, 450)
+        Me.pnlMain.Size = New System.Drawing.Size(420, 450)
         Me.pnlMain.TabIndex = 0
         '
         'FrmKISETUTAISet
@@ -62,7 +62,7 @@ Partial Class FrmKISETUTAISet
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.BackColor = System.Drawing.Color.Gray
-        Me.ClientSize = New System.Drawing.Size(300, 491)
+        Me.ClientSize = New System.Drawing.Size(420, 491)
         Me.ControlBox = False
         Me.Controls.Add(Me.btnCancel)
         Me.Controls.Add(Me.btnOK)

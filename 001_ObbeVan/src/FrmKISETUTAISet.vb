@@ -10,7 +10,8 @@ Public Class FrmKISETUTAISet
         Dim sKISETU() As String = DoRetKISETUNames()
         Dim sRows() As String = Enumerable.Range(1, 12).Select(Function(m) If(G_Language = 0, m & "月", Globalization.CultureInfo.InvariantCulture.DateTimeFormat.GetAbbreviatedMonthName(m))).ToArray()
         ModSETTEIFileOpe.DoReadKISETUControl()
-        Loc_txt = DoMakeInputRows(pnlMain, 4, sRows, {If(G_Language = 0, "季節", "Season")}, 1, "1:" & sKISETU(0) & " 2:" & sKISETU(1) & " 3:" & sKISETU(2))
+        Dim sLegend As String = "1:" & sKISETU(0) & " 2:" & sKISETU(1) & " 3:" & sKISETU(2)
+        Loc_txt = DoMakeInputRows(pnlMain, 4, sRows, {sLegend}, 1, sLegend)
         For m As Integer = 1 To 12
             Loc_txt(m - 1, 0).Text = G_KISETU_MONTH(m).ToString
         Next

@@ -118,7 +118,7 @@ Module ModCONTROLSet
     End Function
     ''' <summary>季節別の時間帯 b (1～3) の見出し。</summary>
     Public Function DoRetBandName(ByVal b As Integer) As String
-        Return If(G_Language = 0, "時間帯", "Zone") & b
+        Return If(G_Language = 0, "時間帯", "#") & b
     End Function
 
 #Region "親機へ送るコマンド (形式は ModBeLinksProtocol の先頭)"
