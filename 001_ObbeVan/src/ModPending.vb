@@ -19,9 +19,3 @@ Module ModMEWTOCOL
 End Module
 
 ' ===== Pending forms, each under its issue =====
-' Issue: Seasonal control settings: season zones, time zones, control rates, and their simple screens
-Public Class FrmKISETUTAISet : Inherits System.Windows.Forms.Form : End Class
-Public Class FrmKISETUBETUTimeSet : Inherits System.Windows.Forms.Form : End Class
-Public Class FrmKISETUBETUTimeSetSimple : Inherits System.Windows.Forms.Form : End Class
-Public Class FrmKISETUBETUControl : Inherits System.Windows.Forms.Form : End Class
-Public Class FrmKISETUBETUControlSimple : Inherits System.Windows.Forms.Form : End Class
