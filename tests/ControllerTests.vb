@@ -133,7 +133,7 @@ Public Class ControllerTests
         DoStartController("300 350 400 280")
         Dim frm As FrmMain = DoOpenMain()
         DoConnect(frm)
-        frm.切断ToolStripMenuItem.PerformClick()
+        frm.ToolStripButton3.PerformClick()      'toolbar 切断, its panel button hidden
         Assert.Equal(0, G_TCPOpenFlag)
         Assert.True(DoWait(Function() DoLogLines("disconnected").Count > 0, 5000))
         Dim Colors As New HashSet(Of Integer)

@@ -729,13 +729,13 @@ Partial Public Class FrmMain
         End If
 
         If BtnRSOpen.Enabled = True Then
-            BtnRSOpen.PerformClick()
+            Call BtnRSOpen_Click(sender, e)
         End If
     End Sub
     Private Sub ToolStripButton3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton3.Click
 
         If BtnRSClose.Enabled = True Then
-            BtnRSClose.PerformClick()
+            Call BtnRSClose_Click(sender, e)
         End If
     End Sub
 
