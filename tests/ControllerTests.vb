@@ -38,7 +38,7 @@ Public Class ControllerTests
     End Sub
 
     Private Sub DoStartController(ByVal sArgs As String)
-        Dim psi As New ProcessStartInfo("mono", """" & Path.Combine(KSPMyAppDir(), "BeLinksController.exe") & """ " & Loc_Port & " " & sArgs) With {.UseShellExecute = False, .RedirectStandardOutput = True}
+        Dim psi As New ProcessStartInfo("mono", """" & Path.GetFullPath(Path.Combine(KSPMyAppDir(), "../../../../stubs/BeLinksController/bin/Debug/BeLinksController.exe")) & """ " & Loc_Port & " " & sArgs) With {.UseShellExecute = False, .RedirectStandardOutput = True}
         Loc_Ctl = Process.Start(psi)
         AddHandler Loc_Ctl.OutputDataReceived, Sub(s, e)
                                                    If e.Data Is Nothing Then Exit Sub
