@@ -25,6 +25,9 @@ Public Class ControllerTests
     Public Sub Dispose() Implements IDisposable.Dispose
         If Loc_Frm IsNot Nothing Then Loc_Frm.Close() : Loc_Frm.Dispose()
         DoStopController()
+        ' The globals read from the keys set here keep their values when a key is gone: defaults back.
+        G_Debug2 = 0 : G_AutoConnect = 0 : G_OYAKIALARMMAILONOFF = 0 : G_LastMonthAutoRecv = 1
+        G_AutoDisConnHOUR = 0 : G_AutoDisConnMINU = 0 : G_AutoConnectHOUR = 0 : G_AutoConnectMINU = 0
         For Each kv In Loc_IniSaved
             If kv.Value Is Nothing Then File.Delete(kv.Key) Else File.WriteAllText(kv.Key, kv.Value)
         Next
@@ -80,6 +83,7 @@ Public Class ControllerTests
         DoSetIni("DemandWatch.ini", "MYMODE", "TYPE", 0)
         DoSetIni("DemandWatch.ini", "SYSTEM", "COMMSCREENVIEW", 0)
         DoSetIni("DemandWatch.ini", "BASEINF", "AUTOCONNECT", intAutoConnect)
+        DoSetIni("DemandWatch.ini", "BASEINF", "LASTMONTHAUTOREAD", 0)     'no monthly data read at start
         DoSetIni("DemandWatch.ini", "DEBUG", "DEBUG2", intDebug2)
         DoSetIni("ALARMOPTION.INI", "ALARMMAIL", "OYAKIALARMMAILONOFF", 1)
         DoSetIni("ALARMOPTION.INI", "ALARMMAIL", "PCALARMMAILONOFF", 0)
@@ -148,17 +152,24 @@ Public Class ControllerTests
     <Fact>
     Public Sub Job3_AutoConnectAtStart_DisconnectAndConnectAtTheirTimes()
         DoStartController("300 350 400 280")
-        If Date.Now.Second > 50 Then Threading.Thread.Sleep((61 - Date.Now.Second) * 1000)
-        DoSetIni("DemandWatch.ini", "BASEINF", "AUTODISCONNHOUR", Date.Now.Hour)
-        DoSetIni("DemandWatch.ini", "BASEINF", "AUTODISCONNMINU", Date.Now.Minute)
+        DoSetIni("DemandWatch.ini", "BASEINF", "AUTODISCONNHOUR", (Date.Now.Hour + 12) Mod 24)
+        DoSetIni("DemandWatch.ini", "BASEINF", "AUTODISCONNMINU", 0)
         DoSetIni("DemandWatch.ini", "BASEINF", "AUTOCONNECTHOUR", (Date.Now.Hour + 12) Mod 24)
-        DoSetIni("DemandWatch.ini", "BASEINF", "AUTOCONNECTMINU", Date.Now.Minute)
+        DoSetIni("DemandWatch.ini", "BASEINF", "AUTOCONNECTMINU", 1)
         Dim frm As FrmMain = DoOpenMain(intAutoConnect:=1)
         Assert.True(DoWait(Function() G_BeLinksConnectFlag = 1, 15000), "connected at start")
+        ' Times as [BASEINF] AUTODISCONN*/AUTOCONNECT* give them, set to the minute now.
+        Dim SetNow As Action(Of Boolean) = Sub(bDisconnect)
+                                               If Date.Now.Second > 52 Then DoWait(Function() Date.Now.Second < 10, 10000)
+                                               G_AutoDisConnHOUR = If(bDisconnect, Date.Now.Hour, (Date.Now.Hour + 12) Mod 24)
+                                               G_AutoConnectHOUR = If(bDisconnect, (Date.Now.Hour + 12) Mod 24, Date.Now.Hour)
+                                               G_AutoDisConnMINU = Date.Now.Minute
+                                               G_AutoConnectMINU = Date.Now.Minute
+                                           End Sub
         frm.tmrSystem.Interval = 50     'the 20-second check comes sooner
-        Assert.True(DoWait(Function() G_TCPOpenFlag = 0, 10000), "disconnected at its time")
-        G_AutoDisConnHOUR = (Date.Now.Hour + 12) Mod 24
-        G_AutoConnectHOUR = Date.Now.Hour
+        SetNow(True)
+        Assert.True(DoWait(Function() G_TCPOpenFlag = 0, 5000), "disconnected at its time")
+        SetNow(False)
         Assert.True(DoWait(Function() G_BeLinksConnectFlag = 1, 15000), "connected at its time")
     End Sub
 
