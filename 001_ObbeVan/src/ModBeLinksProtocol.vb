@@ -144,6 +144,7 @@ Module ModBeLinksProtocol
 
     '受信1バイト解析
     Public Sub DoAnalyzeRcv1Proc(ByVal b As Byte)
+        If G_MyMode <> 0 Then DoAnalyzeRcv1Proc_POWERMETER(b) : Return '電力計 (TCP の受信もここを通る)
         SyncLock Loc_Lock
             If b = 2 Then
                 G_ProtocolResult.AnalyzePhaseNo = 1

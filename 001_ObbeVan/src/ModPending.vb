@@ -57,22 +57,6 @@ Public Class FrmComm
     End Sub
 End Class
 
-' ===== Issue: Power-meter mode: MEWTOCOL polling and display =====
-Module ModMEWTOCOL
-    Public G_intPanaCnt As Integer
-    Public G_dblPanaVal(10) As Double
-    Public Sub DoCalcMEWTOCOLBCCAll(ByVal intEndPnt As Integer)
-    End Sub
-    Public Sub DoCalcMEWTOCOLBCC(ByVal b As Byte)
-    End Sub
-    Public Function DoMEWTOCOL_Get1Word16(ByVal intPnt As Integer) As Integer
-        Return 0
-    End Function
-    Public Function DoMEWTOCOL_MakeCMD_RD(ByVal intStation As Integer, ByVal intStartReg As Integer, ByVal intRegLen As Integer) As String
-        Return ""
-    End Function
-End Module
-
 ' ===== Issue: Alarms: PC alarm check, sound, UDP notice, alarm mail, and the alarm and mail dialogs =====
 Module ModAlarmCheck
     Public Class clsAlarmCheck
