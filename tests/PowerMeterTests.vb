@@ -1,0 +1,191 @@
+Imports System.Net
+Imports System.Net.Sockets
+Imports System.Text.RegularExpressions
+Imports System.Windows.Forms
+Imports ObbeVan
+
+' Power-meter mode ([MYMODE] TYPE=1): FrmMain polls the power meter's stand-in (stubs/PowerMeter)
+' with MEWTOCOL reads and shows demand, remaining minutes and prediction.
+Public Class PowerMeterTests
+    Implements IDisposable
+
+    Private ReadOnly Loc_Dir As String = KSPMyAppDir()
+    Private ReadOnly Loc_Files() As String = {"DemandWatch.ini", "PROTOCOL.INI"}
+    Private ReadOnly Loc_Backup As New Dictionary(Of String, Byte())
+
+    ' The stand-in on a free port; its console lines are kept.
+    Private Class PowerMeterRun
+        Implements IDisposable
+        Public ReadOnly Port As Integer
+        Public ReadOnly Lines As New List(Of String)
+        Private ReadOnly Loc_P As Process
+
+        Public Sub New(ByVal iNoise As Integer)
+            Dim l As New TcpListener(IPAddress.Loopback, 0)
+            l.Start() : Port = CType(l.LocalEndpoint, IPEndPoint).Port : l.Stop()
+            Loc_P = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(KSPMyAppDir(), "PowerMeter.exe") & """ " & Port & " 280 1 " & iNoise) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+            AddHandler Loc_P.OutputDataReceived, Sub(s, e)
+                                                     If e.Data IsNot Nothing Then SyncLock Lines : Lines.Add(e.Data) : End SyncLock
+                                                 End Sub
+            Loc_P.BeginOutputReadLine()
+            DoWait(Function() Has("listening"), 10000)
+        End Sub
+
+        Public Function Has(ByVal sPart As String) As Boolean
+            SyncLock Lines
+                Return Lines.Any(Function(s) s.Contains(sPart))
+            End SyncLock
+        End Function
+
+        ' Demand, minutes and prediction of each good reply sent so far.
+        Public Function Replies() As List(Of Double())
+            SyncLock Lines
+                Return Lines.Select(Function(s) Regex.Match(s, "demand ([\d.]+) kW, (\d+) min, prediction ([\d.]+) kW")).Where(Function(m) m.Success).
+                    Select(Function(m) New Double() {Val(m.Groups(1).Value), Val(m.Groups(2).Value), Val(m.Groups(3).Value)}).ToList()
+            End SyncLock
+        End Function
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            Loc_P.Kill()
+            Loc_P.WaitForExit()
+        End Sub
+    End Class
+
+    Public Sub New()
+        For Each f As String In Loc_Files
+            Dim p As String = Path.Combine(Loc_Dir, f)
+            Loc_Backup(p) = If(File.Exists(p), File.ReadAllBytes(p), Nothing)
+        Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each kv In Loc_Backup
+            If kv.Value Is Nothing Then File.Delete(kv.Key) Else File.WriteAllBytes(kv.Key, kv.Value)
+        Next
+        G_MyMode = 0
+    End Sub
+
+    Private Shared Function DoWait(ByVal cond As Func(Of Boolean), ByVal intMs As Integer) As Boolean
+        Dim sw As Stopwatch = Stopwatch.StartNew()
+        Do Until cond()
+            If sw.ElapsedMilliseconds > intMs Then Return False
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+        Return True
+    End Function
+
+    Private Function DoLogText() As String
+        Dim p As String = Path.Combine(Loc_Dir, "DemandSurvei.log")
+        Return If(File.Exists(p), File.ReadAllText(p), "")
+    End Function
+
+    ' Power-meter mode, the link to the stand-in, the comm monitor on; then FrmMain connects as
+    ' 接続 does behind its licence check.
+    Private Function DoStartConnected(ByVal pm As PowerMeterRun) As FrmMain
+        Dim sIni As String = Path.Combine(Loc_Dir, "DemandWatch.ini")
+        KSPDoSetIniString("MYMODE", "TYPE", "1", sIni)
+        KSPDoSetIniString("SYSTEM", "COMMSCREENVIEW", "1", sIni)
+        sIni = Path.Combine(Loc_Dir, "PROTOCOL.INI")
+        KSPDoSetIniString("COMMSELECT", "TCP", "1", sIni)
+        KSPDoSetIniString("TCPIP", "IP", "127.0.0.1", sIni)
+        KSPDoSetIniString("TCPIP", "PORT", pm.Port.ToString, sIni)
+        Dim frm As New FrmMain
+        frm.Show()
+        GetType(FrmMain).GetMethod("DoConnectProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, Nothing)
+        Return frm
+    End Function
+
+    Private Sub DoClose(ByVal frm As FrmMain)
+        frm.Close()
+        frm.Dispose()
+        For Each f As FrmComm In Application.OpenForms.OfType(Of FrmComm)().ToList()
+            f.Close()
+        Next
+    End Sub
+
+    ' The values shown are those of one reply of the stand-in.
+    Private Sub DoAssertShownIsAReply(ByVal frm As FrmMain, ByVal pm As PowerMeterRun)
+        Dim dblDM As Double = Val(frm.txtDMVal.Text), intZan As Integer = CInt(Val(frm.txtZan.Text)), dblYS As Double = Val(frm.txtYSVal.Text)
+        Assert.Contains(pm.Replies(), Function(r) Math.Abs(r(0) - dblDM) < 0.051 AndAlso r(1) = intZan AndAlso Math.Abs(r(2) - dblYS) < 0.051)
+    End Sub
+
+    ' Job 1: over TCP/IP the demand, remaining minutes and prediction follow the power meter; the
+    ' comm monitor shows the #ECOPWMETER# lines; the items hidden in this mode stay hidden.
+    <Fact>
+    Public Sub Job1_Tcp_MeterValuesShown()
+        Using pm As New PowerMeterRun(0)
+            Dim frm As FrmMain = DoStartConnected(pm)
+            Try
+                Assert.True(DoWait(Function() frm.txtDMVal.Text <> "", 15000), "nothing shown")
+                Assert.True(pm.Has("<- %01#RDD002000020653"))
+                DoAssertShownIsAReply(frm, pm)
+                Dim frmC As FrmComm = Application.OpenForms.OfType(Of FrmComm)().First()
+                Assert.Contains(frmC.lstDisp1.Items.Cast(Of String)(), Function(s) s.Contains("#ECOPWMETER#,"))
+                Assert.False(frm.時刻合わせToolStripMenuItem.Available)
+                Assert.False(frm.警報制御ONOFF設定ToolStripMenuItem1.Available)
+                Assert.False(frm.警報制御率設定ToolStripMenuItem1.Available)
+            Finally
+                DoClose(frm)
+            End Try
+        End Using
+    End Sub
+
+    ' Job 3: every 2nd reply of the stand-in has a character changed on the line: the BCC error is
+    ' logged, what is shown stays, the next good reply is shown.
+    <Fact>
+    Public Sub Job3_WrongBcc_LoggedNothingChanges_NextGoodShown()
+        Using pm As New PowerMeterRun(2)
+            Dim frm As FrmMain = DoStartConnected(pm)
+            Try
+                Assert.True(DoWait(Function() frm.txtDMVal.Text <> "", 15000), "nothing shown")
+                Dim sShown As String = frm.txtDMVal.Text & frm.txtZan.Text & frm.txtYSVal.Text
+                Assert.True(DoWait(Function() DoLogText().Contains("BCC-ERR"), 10000), "no BCC error logged")
+                DoWait(Function() False, 500)
+                Assert.Equal(sShown, frm.txtDMVal.Text & frm.txtZan.Text & frm.txtYSVal.Text)
+                Assert.True(DoWait(Function() frm.txtDMVal.Text & frm.txtZan.Text & frm.txtYSVal.Text <> sShown, 15000), "next reply not shown")
+                DoAssertShownIsAReply(frm, pm)
+            Finally
+                DoClose(frm)
+            End Try
+        End Using
+    End Sub
+
+    Private Shared Function DoBCC(ByVal s As String) As String
+        Return s.Aggregate(0, Function(b, c) b Xor AscW(c)).ToString("X2")
+    End Function
+
+    ' The bytes of a reply as the TCP receive path hands them on, one by one.
+    Private Sub DoReceive(ByVal sText As String)
+        For Each c As Char In sText
+            DoAnalyzeRcv1Proc(CByte(AscW(c)))
+        Next
+    End Sub
+
+    ' The read command and its BCC; the reply's registers (low byte first, low word first) and
+    ' scales; a wrong BCC and an error response are logged and queue nothing.
+    <Fact>
+    Public Sub Command_ReplyDecoding_BccAndErrorReplies()
+        Assert.Equal("%01#RDD0020000206" & "53" & vbCr, DoMEWTOCOL_MakeCMD_RD(1, 200, 7))
+        Assert.Equal("%12#RDD0030000300" & "57" & vbCr, DoMEWTOCOL_MakeCMD_RD(12, 300, 1))
+        G_MyMode = 1
+        KSPLoggingInit_WithMainName("DemandSurvei")
+        Do While DoRetQueueCntRecvBeLinks() > 0 : DoGetQueueRecvBeLinks() : Loop
+
+        ' 123456.78 kW = 00BC614E, 17 min, 654.32 kW = 0000FF98, 12.34 kW = 000004D2
+        Dim sGood As String = "%01$RD" & "4E61BC00" & "1100" & "98FF0000" & "D2040000"
+        DoReceive("xx" & sGood & DoBCC(sGood) & vbCr)
+        Assert.Equal("#ECOPWMETER#,123456.8,17.0,654.3,12.3", DoGetQueueRecvBeLinks())
+
+        Dim iLog As Integer = DoLogText().Length
+        DoReceive(sGood & "00" & vbCr)
+        DoReceive("%01!61" & DoBCC("%01!61") & vbCr)
+        Assert.Equal(0, DoRetQueueCntRecvBeLinks())
+        Dim sLog As String = DoLogText().Substring(iLog)
+        Assert.Contains("#ECOPWMETER#$$$$$$$$$$$$BCC-ERR", sLog)
+        Assert.Contains("#ECOPWMETER#$$$$$$$$$$$$DATA-LENGTH-ERR Length[0]", sLog)
+
+        DoReceive(sGood.Replace("1100", "1200") & DoBCC(sGood.Replace("1100", "1200")) & vbCr)
+        Assert.Equal("#ECOPWMETER#,123456.8,18.0,654.3,12.3", DoGetQueueRecvBeLinks())
+    End Sub
+End Class
