@@ -9,9 +9,7 @@ Imports ObbeVan
 Public Class PowerMeterTests
     Implements IDisposable
 
-    Private ReadOnly Loc_Dir As String = KSPMyAppDir()
-    Private ReadOnly Loc_Files() As String = {"DemandWatch.ini", "PROTOCOL.INI"}
-    Private ReadOnly Loc_Backup As New Dictionary(Of String, Byte())
+    Private ReadOnly Files As New AppFilesBackup()
 
     ' The stand-in on a free port; its console lines are kept.
     Private Class PowerMeterRun
@@ -51,17 +49,8 @@ Public Class PowerMeterTests
         End Sub
     End Class
 
-    Public Sub New()
-        For Each f As String In Loc_Files
-            Dim p As String = Path.Combine(Loc_Dir, f)
-            Loc_Backup(p) = If(File.Exists(p), File.ReadAllBytes(p), Nothing)
-        Next
-    End Sub
-
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each kv In Loc_Backup
-            If kv.Value Is Nothing Then File.Delete(kv.Key) Else File.WriteAllBytes(kv.Key, kv.Value)
-        Next
+        Files.Dispose()
         G_MyMode = 0
     End Sub
 
@@ -75,34 +64,19 @@ Public Class PowerMeterTests
         Return True
     End Function
 
-    Private Function DoLogText() As String
-        Dim p As String = Path.Combine(Loc_Dir, "DemandSurvei.log")
-        Return If(File.Exists(p), File.ReadAllText(p), "")
-    End Function
-
     ' Power-meter mode, the link to the stand-in, the comm monitor on; then FrmMain connects as
     ' 接続 does behind its licence check.
     Private Function DoStartConnected(ByVal pm As PowerMeterRun) As FrmMain
-        Dim sIni As String = Path.Combine(Loc_Dir, "DemandWatch.ini")
-        KSPDoSetIniString("MYMODE", "TYPE", "1", sIni)
-        KSPDoSetIniString("SYSTEM", "COMMSCREENVIEW", "1", sIni)
-        sIni = Path.Combine(Loc_Dir, "PROTOCOL.INI")
-        KSPDoSetIniString("COMMSELECT", "TCP", "1", sIni)
-        KSPDoSetIniString("TCPIP", "IP", "127.0.0.1", sIni)
-        KSPDoSetIniString("TCPIP", "PORT", pm.Port.ToString, sIni)
+        Files.SetIni("DemandWatch.ini", "MYMODE", "TYPE", "1")
+        Files.SetIni("DemandWatch.ini", "SYSTEM", "COMMSCREENVIEW", "1")
+        Files.SetIni("PROTOCOL.INI", "COMMSELECT", "TCP", "1")
+        Files.SetIni("PROTOCOL.INI", "TCPIP", "IP", "127.0.0.1")
+        Files.SetIni("PROTOCOL.INI", "TCPIP", "PORT", pm.Port.ToString)
         Dim frm As New FrmMain
         frm.Show()
         GetType(FrmMain).GetMethod("DoConnectProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, Nothing)
         Return frm
     End Function
-
-    Private Sub DoClose(ByVal frm As FrmMain)
-        frm.Close()
-        frm.Dispose()
-        For Each f As FrmComm In Application.OpenForms.OfType(Of FrmComm)().ToList()
-            f.Close()
-        Next
-    End Sub
 
     ' The values shown are those of one reply of the stand-in.
     Private Sub DoAssertShownIsAReply(ByVal frm As FrmMain, ByVal pm As PowerMeterRun)
@@ -126,7 +100,7 @@ Public Class PowerMeterTests
                 Assert.False(frm.警報制御ONOFF設定ToolStripMenuItem1.Available)
                 Assert.False(frm.警報制御率設定ToolStripMenuItem1.Available)
             Finally
-                DoClose(frm)
+                frm.Close()
             End Try
         End Using
     End Sub
@@ -140,13 +114,13 @@ Public Class PowerMeterTests
             Try
                 Assert.True(DoWait(Function() frm.txtDMVal.Text <> "", 15000), "nothing shown")
                 Dim sShown As String = frm.txtDMVal.Text & frm.txtZan.Text & frm.txtYSVal.Text
-                Assert.True(DoWait(Function() DoLogText().Contains("BCC-ERR"), 10000), "no BCC error logged")
+                Assert.True(DoWait(Function() Files.NewLogText().Contains("BCC-ERR"), 10000), "no BCC error logged")
                 DoWait(Function() False, 500)
                 Assert.Equal(sShown, frm.txtDMVal.Text & frm.txtZan.Text & frm.txtYSVal.Text)
                 Assert.True(DoWait(Function() frm.txtDMVal.Text & frm.txtZan.Text & frm.txtYSVal.Text <> sShown, 15000), "next reply not shown")
                 DoAssertShownIsAReply(frm, pm)
             Finally
-                DoClose(frm)
+                frm.Close()
             End Try
         End Using
     End Sub
@@ -177,11 +151,10 @@ Public Class PowerMeterTests
         DoReceive("xx" & sGood & DoBCC(sGood) & vbCr)
         Assert.Equal("#ECOPWMETER#,123456.8,17.0,654.3,12.3", DoGetQueueRecvBeLinks())
 
-        Dim iLog As Integer = DoLogText().Length
         DoReceive(sGood & "00" & vbCr)
         DoReceive("%01!61" & DoBCC("%01!61") & vbCr)
         Assert.Equal(0, DoRetQueueCntRecvBeLinks())
-        Dim sLog As String = DoLogText().Substring(iLog)
+        Dim sLog As String = Files.NewLogText()
         Assert.Contains("#ECOPWMETER#$$$$$$$$$$$$BCC-ERR", sLog)
         Assert.Contains("#ECOPWMETER#$$$$$$$$$$$$DATA-LENGTH-ERR Length[0]", sLog)
 
