@@ -603,6 +603,13 @@ Partial Public Class FrmMain
         'イベントファイルが使用されたときは読み込む
         Call DoReadEventInf1()
 
+        '前月データ自動取得（今月まだ実行していない場合）
+        If G_LastMonthAutoRecv <> 0 And KSPToday2YYYYMM() <> G_LastMonthExecYYYYMM Then
+            Call DoConfirmAutoDataRead_MonthlyDemand()
+            Call DoConfirmAutoDataRead_MonthlyEco()
+            Call DoSaveEventInf1_LastMonth()
+        End If
+
         '自動月次メール
         Call DoExecAutoMonthlyMail()
 
@@ -659,6 +666,9 @@ Partial Public Class FrmMain
         If (LoctmrBeLinksRECVCnt > 999999) Then
             LoctmrBeLinksRECVCnt = 0
         End If
+
+        ' Mono は SerialPort.DataReceived を起こさないので、着いたバイトをここから受信処理へ渡す
+        If Type.GetType("Mono.Runtime") IsNot Nothing AndAlso SerialPortBeLinks.IsOpen AndAlso SerialPortBeLinks.BytesToRead > 0 Then SerialPortBeLinks_DataReceived(SerialPortBeLinks, Nothing)
 
         '通信タイムアウトカウント
         If (G_ProtocolResult.DoGetBeLinksTimeOut() > 0) Then

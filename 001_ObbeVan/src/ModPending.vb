@@ -43,15 +43,6 @@ Module ModAlarmCheck
     End Sub
 End Module
 
-' ===== Issue: Data acquisition from the controller: demand, eco and temperature data, daily and monthly automatic reads =====
-Module ModBeLinksFileECO
-    Public G_BeLinksFileBuf(100) As String
-    Public G_BeLinksFileBufCnt As Integer
-    Public Function DoMakeBeLinksFileFullPathDMD4Write(ByVal intYear As Integer, ByVal intMonth As Integer) As String
-        Return ""
-    End Function
-End Module
-
 ' ===== Pending forms, each under its issue =====
 ' Issue: The controller over RS-232C, and the link settings dialogs
 Public Class FrmCommSelect : Inherits System.Windows.Forms.Form : End Class
@@ -62,13 +53,6 @@ Public Class FrmAlarmOptionSet : Inherits System.Windows.Forms.Form : End Class
 Public Class FrmMailBaseInfSet : Inherits System.Windows.Forms.Form : End Class
 Public Class FrmSENDTO : Inherits System.Windows.Forms.Form : End Class
 Public Class FrmSendTestMail : Inherits System.Windows.Forms.Form : End Class
-' Issue: Basic, display and comm-base settings, masters, multi-group
-Public Class FrmBaseInfSet : Inherits System.Windows.Forms.Form : End Class
-Public Class FrmDispBaseInfSet : Inherits System.Windows.Forms.Form : End Class
-Public Class FrmGetDataParaSet : Inherits System.Windows.Forms.Form : End Class
-Public Class FrmMasClient : Inherits System.Windows.Forms.Form : End Class
-Public Class FrmMasGroup : Inherits System.Windows.Forms.Form : End Class
-Public Class FrmMasChannel : Inherits System.Windows.Forms.Form : End Class
 ' Issue: Controller settings: time set, AC control, alarm control, order control, slave units, weekday control
 Public Class FrmTimeSet : Inherits System.Windows.Forms.Form : End Class
 Public Class FrmKUUCHOUKIONOF : Inherits System.Windows.Forms.Form : End Class
@@ -84,10 +68,6 @@ Public Class FrmKISETUBETUTimeSet : Inherits System.Windows.Forms.Form : End Cla
 Public Class FrmKISETUBETUTimeSetSimple : Inherits System.Windows.Forms.Form : End Class
 Public Class FrmKISETUBETUControl : Inherits System.Windows.Forms.Form : End Class
 Public Class FrmKISETUBETUControlSimple : Inherits System.Windows.Forms.Form : End Class
-' Issue: Data acquisition from the controller: demand, eco and temperature data, daily and monthly automatic reads
-Public Class FrmDemandRead : Inherits System.Windows.Forms.Form : End Class
-Public Class FrmEcoRead : Inherits System.Windows.Forms.Form : End Class
-Public Class FrmTempRead : Inherits System.Windows.Forms.Form : End Class
 ' Issue: Raw data and history display, CSV export
 Public Class FrmCalenderSelectDMD : Inherits System.Windows.Forms.Form : End Class
 Public Class FrmCalenderSelect : Inherits System.Windows.Forms.Form : End Class
