@@ -64,20 +64,15 @@ Public Class PowerMeterTests
         Return True
     End Function
 
-    ' Power-meter mode with the comm monitor, no monthly read at start, the link (TCP/IP to port).
-    Private Sub DoSetIni(ByVal intTCP As Integer, ByVal intPort As Integer)
+    ' Power-meter mode, the comm monitor on, no monthly read at start, the link (TCP/IP or RS-232C)
+    ' to the stand-in; then FrmMain connects as 接続 does behind its licence check.
+    Private Function DoStartConnected(ByVal intTCP As Integer, ByVal intPort As Integer) As FrmMain
         Files.SetIni("DemandWatch.ini", "MYMODE", "TYPE", "1")
         Files.SetIni("DemandWatch.ini", "SYSTEM", "COMMSCREENVIEW", "1")
         Files.SetIni("DemandWatch.ini", "BASEINF", "LASTMONTHAUTOREAD", "0")
         Files.SetIni("PROTOCOL.INI", "COMMSELECT", "TCP", intTCP.ToString)
         Files.SetIni("PROTOCOL.INI", "TCPIP", "IP", "127.0.0.1")
         Files.SetIni("PROTOCOL.INI", "TCPIP", "PORT", intPort.ToString)
-    End Sub
-
-    ' Power-meter mode, the link to the stand-in, the comm monitor on; then FrmMain connects as
-    ' 接続 does behind its licence check.
-    Private Function DoStartConnected(ByVal pm As PowerMeterRun) As FrmMain
-        DoSetIni(1, pm.Port)
         Dim frm As New FrmMain
         frm.Show()
         GetType(FrmMain).GetMethod("DoConnectProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, Nothing)
@@ -95,7 +90,7 @@ Public Class PowerMeterTests
     <Fact>
     Public Sub Job1_Tcp_MeterValuesShown()
         Using pm As New PowerMeterRun(0)
-            Dim frm As FrmMain = DoStartConnected(pm)
+            Dim frm As FrmMain = DoStartConnected(1, pm.Port)
             Try
                 Assert.True(DoWait(Function() frm.txtDMVal.Text <> "", 15000), "nothing shown")
                 Assert.True(pm.Has("<- %01#RDD002000020653"))
@@ -111,31 +106,23 @@ Public Class PowerMeterTests
         End Using
     End Sub
 
-    ' Job 2: over RS-232C (a socat pty joined to the stand-in, the modem-line shim preloaded) the
-    ' program, connecting at start, shows the meter's values: its log keeps the comm monitor's lines.
+    ' Job 2: the same over RS-232C (a socat pty joined to the stand-in; the test host runs with the
+    ' modem-line shim, see Tests.vbproj).
     <Fact>
     Public Sub Job2_Serial_MeterValuesShown()
         Using pm As New PowerMeterRun(0)
             Dim sTty As String = Path.Combine(Path.GetTempPath(), "ttyPM" & pm.Port)
             Using socat As Process = Process.Start(New ProcessStartInfo("socat", "pty,raw,echo=0,link=" & sTty & " tcp:127.0.0.1:" & pm.Port) With {.UseShellExecute = False})
                 Assert.True(DoWait(Function() File.Exists(sTty), 5000))
-                DoSetIni(0, 0)
-                Files.SetIni("DemandWatch.ini", "BASEINF", "AUTOCONNECT", "1")
                 Files.SetIni("PROTOCOL.INI", "RS232C", "COMPORT", sTty)
-                Dim psi As New ProcessStartInfo("mono", """" & Path.Combine(KSPMyAppDir(), "ObbeVan.exe") & """") With {.UseShellExecute = False}
-                psi.EnvironmentVariables("LD_PRELOAD") = Path.Combine(KSPMyAppDir(), "libserialshim.so")
-                Using obbe As Process = Process.Start(psi)
-                    Try
-                        Dim re As New Regex("#ECOPWMETER#,[\d.,]+[\s\S]*デマンド\[([\d.]+)_kw\] 予測\[([\d.]+)_kw\] 残\[(\d+)_Min\]")
-                        Assert.True(DoWait(Function() re.IsMatch(Files.NewLogText()), 30000), "no meter values shown")
-                        Dim m As Match = re.Match(Files.NewLogText())
-                        Assert.Contains(pm.Replies(), Function(r) Math.Abs(r(0) - Val(m.Groups(1).Value)) < 0.051 AndAlso r(1) = Val(m.Groups(3).Value) AndAlso Math.Abs(r(2) - Val(m.Groups(2).Value)) < 0.051)
-                    Finally
-                        obbe.Kill()
-                        obbe.WaitForExit()
-                        If Not socat.HasExited Then socat.Kill()
-                    End Try
-                End Using
+                Dim frm As FrmMain = DoStartConnected(0, pm.Port)
+                Try
+                    Assert.True(DoWait(Function() frm.txtDMVal.Text <> "", 15000), "nothing shown")
+                    DoAssertShownIsAReply(frm, pm)
+                Finally
+                    frm.Close()
+                    socat.Kill()
+                End Try
             End Using
         End Using
     End Sub
@@ -145,7 +132,7 @@ Public Class PowerMeterTests
     <Fact>
     Public Sub Job3_WrongBcc_LoggedNothingChanges_NextGoodShown()
         Using pm As New PowerMeterRun(2)
-            Dim frm As FrmMain = DoStartConnected(pm)
+            Dim frm As FrmMain = DoStartConnected(1, pm.Port)
             Try
                 Assert.True(DoWait(Function() frm.txtDMVal.Text <> "", 15000), "nothing shown")
                 Dim sShown As String = frm.txtDMVal.Text & frm.txtZan.Text & frm.txtYSVal.Text
