@@ -113,7 +113,8 @@ Public Class AlarmTests
                             Dim ep As New Net.IPEndPoint(Net.IPAddress.Any, 0)
                             Assert.StartsWith("ALARM," & lv & "," & Names(lv) & ",", G_encSjis.GetString(Listener.Receive(ep)))
                         Next
-                        For i As Integer = 1 To 100
+                        ' The stand-in writes the samples when PlayWav stops the sound (10 s).
+                        For i As Integer = 1 To 300
                             If File.Exists(sOut) AndAlso New FileInfo(sOut).Length >= Samples.Length Then Exit For
                             Threading.Thread.Sleep(100)
                         Next
@@ -122,7 +123,7 @@ Public Class AlarmTests
                     Finally
                         frm.Close()
                         G_WAV_ALARM_CHUUI = sWavs(0) : G_WAV_ALARM_KEIKAI = sWavs(1) : G_WAV_ALARM_GENKAI = sWavs(2)
-                        ' PlayWav.exe plays for 10 seconds: it is ended here (found by its file).
+                        ' A PlayWav.exe still playing is ended (found by its file).
                         For Each sDir In Directory.GetDirectories("/proc")
                             Try
                                 If File.ReadAllText(sDir & "/cmdline").Contains(sWav) Then Process.GetProcessById(CInt(Path.GetFileName(sDir))).Kill()
