@@ -23,15 +23,6 @@ End Module
 Public Class FrmCommSelect : Inherits System.Windows.Forms.Form : End Class
 Public Class FrmLANSet : Inherits System.Windows.Forms.Form : End Class
 Public Class FrmCOMMPORTSet : Inherits System.Windows.Forms.Form : End Class
-' Issue: Controller settings: time set, AC control, alarm control, order control, slave units, weekday control
-Public Class FrmTimeSet : Inherits System.Windows.Forms.Form : End Class
-Public Class FrmKUUCHOUKIONOF : Inherits System.Windows.Forms.Form : End Class
-Public Class FrmKEIHOUCTLOnOF : Inherits System.Windows.Forms.Form : End Class
-Public Class FrmKEIHOUControlPercent : Inherits System.Windows.Forms.Form : End Class
-Public Class FrmJUNJOCONTROL : Inherits System.Windows.Forms.Form : End Class
-Public Class FrmKOKISet : Inherits System.Windows.Forms.Form : End Class
-Public Class FrmYOUBICTLEXESET : Inherits System.Windows.Forms.Form : End Class
-Public Class FrmYOUBICTLSET : Inherits System.Windows.Forms.Form : End Class
 ' Issue: Seasonal control settings: season zones, time zones, control rates, and their simple screens
 Public Class FrmKISETUTAISet : Inherits System.Windows.Forms.Form : End Class
 Public Class FrmKISETUBETUTimeSet : Inherits System.Windows.Forms.Form : End Class
