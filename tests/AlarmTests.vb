@@ -1,16 +1,9 @@
 Imports System.Windows.Forms
 Imports ObbeVan
 
-' Helpers of the alarm and mail tests: the main window started as the program starts it, INI
-' files of the test folder kept and put back, a modal dialog driven while it is open.
+' Helpers of the alarm and mail tests: INI files of the test folder kept and put back, a modal
+' dialog driven while it is open.
 Public Module AlarmTestUi
-    Public Function DoStartMain() As FrmMain
-        Dim frm As New FrmMain
-        frm.Show()
-        Application.DoEvents()
-        Return frm
-    End Function
-
     ' Runs act with the named INI files of the test folder saved first and put back after.
     Public Sub DoWithIniFiles(ByVal act As Action, ParamArray Names() As String)
         Dim Saved As New Dictionary(Of String, Byte())
@@ -28,15 +21,21 @@ Public Module AlarmTestUi
         End Try
     End Sub
 
-    ' Runs open (which shows a dialog of type T modally) and drive on the dialog once it is shown.
+    ' Runs open (which shows a dialog of type T modally) and drive on the dialog once it is shown;
+    ' what drive throws is thrown here.
     Public Sub DoDriveDialog(Of T As Form)(ByVal open As Action, ByVal drive As Action(Of T))
+        Dim Err As Exception = Nothing
+        Dim Driven As Boolean = False
         Dim tmr As New Timer With {.Interval = 100}
         AddHandler tmr.Tick, Sub()
                                  Dim f As T = Application.OpenForms.OfType(Of T)().FirstOrDefault()
                                  If f Is Nothing OrElse Not f.Visible Then Exit Sub
                                  tmr.Stop()
+                                 Driven = True
                                  Try
                                      drive(f)
+                                 Catch ex As Exception
+                                     Err = ex
                                  Finally
                                      If f.Visible Then f.Close()
                                  End Try
@@ -47,6 +46,8 @@ Public Module AlarmTestUi
         Finally
             tmr.Dispose()
         End Try
+        If Err IsNot Nothing Then Throw New Exception("in " & GetType(T).Name, Err)
+        Assert.True(Driven, GetType(T).Name & " did not open")
     End Sub
 
     Public Function DoGetPrivate(ByVal frm As FrmMain, ByVal sName As String) As Object
@@ -72,12 +73,26 @@ Public Class AlarmTests
     End Sub
 
     ' Job 1: the PC check in FrmMain's alarm handler raises each level in turn: the level blinks,
-    ' a UDP notice names it, and without the mail licence the status bar says no mail was sent.
+    ' a UDP notice names it, PlayWav.exe plays the level's sound (ALSA stand-in), and without the
+    ' mail licence the status bar says no mail was sent.
     <Fact>
-    Public Sub PcAlarm_EachLevel_BlinksSendsUdp_NoMailWithoutLicence()
+    Public Sub PcAlarm_EachLevel_BlinksSendsUdpPlaysSound_NoMailWithoutLicence()
+        Dim sWav As String = Path.Combine(KSPMyAppDir(), "alarmtest.wav")
+        Dim sOut As String = Path.GetTempFileName()
+        File.Delete(sOut)
+        Environment.SetEnvironmentVariable("ALSA_CONFIG_PATH", "/usr/share/alsa/alsa.conf:" & Path.GetFullPath(Path.Combine(KSPMyAppDir(), "../../../../stubs/alsa/asound.conf")))
+        Environment.SetEnvironmentVariable("PLAYWAV_SOUND_OUT", sOut)
+        Dim Samples(7999) As Byte
+        Call New Random(7).NextBytes(Samples)
+        Using w As New BinaryWriter(File.Create(sWav))
+            w.Write("RIFF".ToCharArray()) : w.Write(36 + Samples.Length) : w.Write("WAVEfmt ".ToCharArray())
+            w.Write(16) : w.Write(1S) : w.Write(1S) : w.Write(8000) : w.Write(16000) : w.Write(2S) : w.Write(16S)
+            w.Write("data".ToCharArray()) : w.Write(Samples.Length) : w.Write(Samples)
+        End Using
+        Dim sWavs() As String = {G_WAV_ALARM_CHUUI, G_WAV_ALARM_KEIKAI, G_WAV_ALARM_GENKAI}
         DoWithIniFiles(
             Sub()
-                Dim frm As FrmMain = DoStartMain()
+                Dim frm As FrmMain = StartTests.DoStartMain()
                 Using Listener As New Net.Sockets.UdpClient(New Net.IPEndPoint(Net.IPAddress.Loopback, 0))
                     Try
                         Listener.Client.ReceiveTimeout = 5000
@@ -86,6 +101,7 @@ Public Class AlarmTests
                         G_SendUDPOnAlarm = 1
                         G_UDPAlarmIP = "127.0.0.1"
                         G_UDPAlarmPort = CType(Listener.Client.LocalEndPoint, Net.IPEndPoint).Port
+                        G_WAV_ALARM_CHUUI = "" : G_WAV_ALARM_KEIKAI = "" : G_WAV_ALARM_GENKAI = sWav
                         Dim mi = GetType(FrmMain).GetMethod("DoAlarmMailProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
                         Dim fi = GetType(FrmMain).GetField("LoctmrBeLinksRECVCnt", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
                         Dim Names() As String = {"", "注意", "警戒", "限界"}
@@ -97,8 +113,25 @@ Public Class AlarmTests
                             Dim ep As New Net.IPEndPoint(Net.IPAddress.Any, 0)
                             Assert.StartsWith("ALARM," & lv & "," & Names(lv) & ",", G_encSjis.GetString(Listener.Receive(ep)))
                         Next
+                        ' The stand-in writes the samples when PlayWav stops the sound (10 s).
+                        For i As Integer = 1 To 300
+                            If File.Exists(sOut) AndAlso New FileInfo(sOut).Length >= Samples.Length Then Exit For
+                            Threading.Thread.Sleep(100)
+                        Next
+                        Assert.True(File.Exists(sOut), "nothing played")
+                        Assert.Equal(Samples, File.ReadAllBytes(sOut).Take(Samples.Length).ToArray())
                     Finally
                         frm.Close()
+                        G_WAV_ALARM_CHUUI = sWavs(0) : G_WAV_ALARM_KEIKAI = sWavs(1) : G_WAV_ALARM_GENKAI = sWavs(2)
+                        ' A PlayWav.exe still playing is ended (found by its file).
+                        For Each sDir In Directory.GetDirectories("/proc")
+                            Try
+                                If File.ReadAllText(sDir & "/cmdline").Contains(sWav) Then Process.GetProcessById(CInt(Path.GetFileName(sDir))).Kill()
+                            Catch ex As Exception
+                            End Try
+                        Next
+                        File.Delete(sWav)
+                        File.Delete(sOut)
                     End Try
                 End Using
             End Sub, "ALARMOPTION.INI", "DemandWatch.ini")
@@ -167,7 +200,7 @@ Public Class AlarmTests
     Public Sub AlarmOptionDialog_RefusesText_SavesAndShowsLimits()
         DoWithIniFiles(
             Sub()
-                Dim frm As FrmMain = DoStartMain()
+                Dim frm As FrmMain = StartTests.DoStartMain()
                 Dim Msgs As List(Of String) = Nothing
                 Try
                     DoDriveDialog(Of FrmAlarmOptionSet)(
@@ -193,7 +226,7 @@ Public Class AlarmTests
                     frm.Close()
                 End Try
                 G_CHUUIKW = 0 : G_GENKAIKW = 0 : G_CHUUIEXEMM = 0 : G_PCALARMMAILONOFF = 0
-                frm = DoStartMain()
+                frm = StartTests.DoStartMain()
                 Try
                     Assert.Equal("120.5 kW", frm.txtLimitCHUUI.Text)
                     Assert.Equal("220 kW", frm.txtLimitKEIKAI.Text)

@@ -99,7 +99,7 @@ Public Class MailTests
     Public Sub MailDialogs_SavedAndReadBack()
         DoWithIniFiles(
             Sub()
-                Dim frm As FrmMain = DoStartMain()
+                Dim frm As FrmMain = StartTests.DoStartMain()
                 Dim Msgs As List(Of String) = Nothing
                 Try
                     DoDriveDialog(Of FrmMailBaseInfSet)(
@@ -130,7 +130,7 @@ Public Class MailTests
                 Assert.Equal({"入力データが間違っています。"}, Msgs)
                 Dispose()
                 G_MonthlyMail = 0
-                frm = DoStartMain()
+                frm = StartTests.DoStartMain()
                 Try
                     Assert.Equal("127.0.0.1", G_SMTPServer)
                     Assert.Equal(2525, G_SMTPPort)
@@ -157,7 +157,7 @@ Public Class MailTests
         Dim Msgs As New List(Of String)
         DoWithIniFiles(
             Sub()
-                Dim frm As FrmMain = DoStartMain()
+                Dim frm As FrmMain = StartTests.DoStartMain()
                 Dim Smtp As New SmtpStandIn
                 Try
                     DoSetMail(Smtp.Port)
