@@ -120,7 +120,7 @@ Public Class EcoAnalysisTests
                     KSPDoSetIniString("MAILINF", "SMTPSERVER", "127.0.0.1", G_MyPath & "\" & GC_MAILINF_INIFILE)
                     KSPDoSetIniString("MAILINF", "SMTPPORT", Smtp.Port.ToString, G_MyPath & "\" & GC_MAILINF_INIFILE)
                     KSPDoSetIniString("MAILINF", "MAILFROM", "demand@example.com", G_MyPath & "\" & GC_MAILINF_INIFILE)
-                    Using frmMain As FrmMain = AlarmTestUi.DoStartMain()
+                    Using frmMain As FrmMain = StartTests.DoStartMain()
                         Dim sw = Stopwatch.StartNew()
                         Do While sw.ElapsedMilliseconds < 2500
                             Application.DoEvents()
