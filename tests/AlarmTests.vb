@@ -21,35 +21,6 @@ Public Module AlarmTestUi
         End Try
     End Sub
 
-    ' Runs open (which shows a dialog of type T modally) and drive on the dialog once it is shown;
-    ' what drive throws is thrown here.
-    Public Sub DoDriveDialog(Of T As Form)(ByVal open As Action, ByVal drive As Action(Of T))
-        Dim Err As Exception = Nothing
-        Dim Driven As Boolean = False
-        Dim tmr As New Timer With {.Interval = 100}
-        AddHandler tmr.Tick, Sub()
-                                 Dim f As T = Application.OpenForms.OfType(Of T)().FirstOrDefault()
-                                 If f Is Nothing OrElse Not f.Visible Then Exit Sub
-                                 tmr.Stop()
-                                 Driven = True
-                                 Try
-                                     drive(f)
-                                 Catch ex As Exception
-                                     Err = ex
-                                 Finally
-                                     If f.Visible Then f.Close()
-                                 End Try
-                             End Sub
-        tmr.Start()
-        Try
-            open()
-        Finally
-            tmr.Dispose()
-        End Try
-        If Err IsNot Nothing Then Throw New Exception("in " & GetType(T).Name, Err)
-        Assert.True(Driven, GetType(T).Name & " did not open")
-    End Sub
-
     Public Function DoGetPrivate(ByVal frm As FrmMain, ByVal sName As String) As Object
         Return GetType(FrmMain).GetField(sName, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frm)
     End Function
@@ -203,7 +174,7 @@ Public Class AlarmTests
                 Dim frm As FrmMain = StartTests.DoStartMain()
                 Dim Msgs As List(Of String) = Nothing
                 Try
-                    DoDriveDialog(Of FrmAlarmOptionSet)(
+                    TestUi.DoOnDialog(Of FrmAlarmOptionSet)(
                         Sub() frm.警報条件設定ToolStripMenuItem1.PerformClick(),
                         Sub(dlg)
                             Msgs = DoAnswerMessageBoxes(Sub()

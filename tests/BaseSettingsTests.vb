@@ -29,36 +29,6 @@ Public Class BaseSettingsTests
         Return KSPDoGetIniString(sSection, sKey, "(none)", G_MyPath & "\" & sFile)
     End Function
 
-    ' open calls a menu handler that shows a dialog with ShowDialog; act runs on the dialog once
-    ' it is shown (and must close it).
-    Private Shared Sub DoOnDialog(Of T As Form)(ByVal open As Action, ByVal act As Action(Of T))
-        Dim Err As Exception = Nothing
-        Dim Acted As Boolean = False
-        Dim tmr As New Timer With {.Interval = 100}
-        AddHandler tmr.Tick, Sub()
-                                 Dim d = Application.OpenForms.OfType(Of T)().FirstOrDefault()
-                                 If d Is Nothing OrElse Not d.Visible Then Exit Sub
-                                 tmr.Stop()
-                                 Acted = True
-                                 Try
-                                     act(d)
-                                 Catch ex As Exception
-                                     Err = ex
-                                 Finally
-                                     If d.Visible Then d.Close()
-                                 End Try
-                             End Sub
-        tmr.Start()
-        Try
-            open()
-        Finally
-            tmr.Stop()
-            tmr.Dispose()
-        End Try
-        If Err IsNot Nothing Then Throw New Exception("in the dialog", Err)
-        Assert.True(Acted, GetType(T).Name & " did not open")
-    End Sub
-
     ' A WAV of 1 second (8 kHz, 16 bit, mono) of random samples; returns the samples.
     Private Shared Function DoMakeWav(ByVal sFile As String) As Byte()
         Dim Data(15999) As Byte
@@ -117,7 +87,7 @@ Public Class BaseSettingsTests
                 AddHandler f.picProgress.Paint, Sub() Paints += 1
                 Try
                     Dim Msgs = TestUi.DoAnswerMessageBoxes(
-                        Sub() DoOnDialog(Of FrmBaseInfSet1)(Sub() f.子機数設定ToolStripMenuItem.PerformClick(),
+                        Sub() TestUi.DoOnDialog(Of FrmBaseInfSet1)(Sub() f.子機数設定ToolStripMenuItem.PerformClick(),
                                                             Sub(d)
                                                                 d.txtCHUUI.Text = ""
                                                                 d.btnTryMusicCHUUI.PerformClick()
@@ -135,7 +105,7 @@ Public Class BaseSettingsTests
                     Assert.Equal("450", DoIni("BASEINF", "DEMANDCONTRACT"))
                     Assert.True(Paints > 0, "progress bar not redrawn (toolbar)")
 
-                    DoOnDialog(Of FrmBaseInfSet1)(Sub() f.基本設定ToolStripMenuItem.PerformClick(),
+                    TestUi.DoOnDialog(Of FrmBaseInfSet1)(Sub() f.基本設定ToolStripMenuItem.PerformClick(),
                                                   Sub(d)
                                                       d.txtDMDKEIYAKU.Text = "520"
                                                       Paints = 0

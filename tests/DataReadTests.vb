@@ -99,36 +99,6 @@ Public Class DataReadTests
         Loop
     End Sub
 
-    ' Clicks the menu item; act runs on the dialog once it is shown. Returns the message boxes.
-    Private Shared Function DoOnDialog(Of T As Form)(ByVal item As ToolStripItem, ByVal act As Action(Of T)) As List(Of String)
-        Dim Err As Exception = Nothing
-        Dim Acted As Boolean = False
-        Dim tmr As New Timer With {.Interval = 100}
-        AddHandler tmr.Tick, Sub()
-                                 Dim d = Application.OpenForms.OfType(Of T)().FirstOrDefault()
-                                 If d Is Nothing OrElse Not d.Visible Then Exit Sub
-                                 tmr.Stop()
-                                 Acted = True
-                                 Try
-                                     act(d)
-                                 Catch ex As Exception
-                                     Err = ex
-                                 Finally
-                                     If d.Visible Then d.Close()
-                                 End Try
-                             End Sub
-        tmr.Start()
-        Dim Msgs As List(Of String)
-        Try
-            Msgs = TestUi.DoAnswerMessageBoxes(Sub() item.PerformClick())
-        Finally
-            tmr.Stop()
-            tmr.Dispose()
-        End Try
-        If Err IsNot Nothing Then Throw New Exception("in the dialog", Err)
-        Assert.True(Acted, GetType(T).Name & " did not open")
-        Return Msgs
-    End Function
     Private Shared Sub DoRange(ByVal d As FrmEcoRead, ByVal dtFrom As Date, ByVal dtTo As Date, ByVal intCHFrom As Integer, ByVal intCHTo As Integer)
         d.dtpFrom.Value = dtFrom
         d.dtpTo.Value = dtTo
@@ -142,7 +112,7 @@ Public Class DataReadTests
     Public Sub DemandRead_MonthFileAndFourHistories_FutureMonthNotWritten()
         DoStart()
         Dim m As Date = Today.AddDays(1 - Today.Day).AddMonths(-1)
-        Dim Msgs = DoOnDialog(Of FrmDemandRead)(Loc_Main.デマンドデータ取得ToolStripMenuItem,
+        Dim Msgs = DataViewTests.DoOnDialog(Of FrmDemandRead)(Loc_Main.デマンドデータ取得ToolStripMenuItem,
                                                Sub(d)
                                                    d.dtpMonth.Value = m
                                                    d.btnOK.PerformClick()
@@ -169,7 +139,7 @@ Public Class DataReadTests
     Public Sub EcoRead_TwoDaysTwoChannels_SkipReadsOnlyWhatFailsTheCheck()
         DoStart()
         Dim d0 As Date = Today.AddDays(-2)
-        Dim Msgs = DoOnDialog(Of FrmEcoRead)(Loc_Main.エコデータ取得ToolStripMenuItem, Sub(d) DoRange(d, d0, d0.AddDays(1), 1, 2))
+        Dim Msgs = DataViewTests.DoOnDialog(Of FrmEcoRead)(Loc_Main.エコデータ取得ToolStripMenuItem, Sub(d) DoRange(d, d0, d0.AddDays(1), 1, 2))
         Assert.Equal({"取得 4件、スキップ 0件、データ無し 0件"}, Msgs)
         For Each dt In {d0, d0.AddDays(1)}
             For ch As Integer = 1 To 2
@@ -179,7 +149,7 @@ Public Class DataReadTests
         Dim sBad As String = DoMakeBeLinksFileFullPathECO(d0.Year, d0.Month, d0.Day, 2)
         File.WriteAllLines(DoLocal(sBad), File.ReadAllLines(DoLocal(sBad)).Take(48))
         Dim n0 As Integer = DoRequests("E101GL")
-        Msgs = DoOnDialog(Of FrmEcoRead)(Loc_Main.エコデータ取得既存スキップToolStripMenuItem, Sub(d) DoRange(d, d0, d0.AddDays(1), 1, 2))
+        Msgs = DataViewTests.DoOnDialog(Of FrmEcoRead)(Loc_Main.エコデータ取得既存スキップToolStripMenuItem, Sub(d) DoRange(d, d0, d0.AddDays(1), 1, 2))
         Assert.Equal({"取得 1件、スキップ 3件、データ無し 0件"}, Msgs)
         Assert.Equal(1, DoRequests("E101GL") - n0)
         Assert.Equal(0, DoTempCheckDataFile(2, sBad))
@@ -191,7 +161,7 @@ Public Class DataReadTests
         DoStart()
         Assert.True(Loc_Main.温度データ取得ToolStripMenuItem.Available)
         Dim y As Date = Today.AddDays(-1)
-        Dim Msgs = DoOnDialog(Of FrmTempRead)(Loc_Main.温度データ取得ToolStripMenuItem, Sub(d) DoRange(d, y, y, 10, 11))
+        Dim Msgs = DataViewTests.DoOnDialog(Of FrmTempRead)(Loc_Main.温度データ取得ToolStripMenuItem, Sub(d) DoRange(d, y, y, 10, 11))
         Assert.Equal({"取得 1件、スキップ 0件、データ無し 1件"}, Msgs)
         Assert.Equal(0, DoTempCheckDataFile(2, DoMakeBeLinksFileFullPathTEMP(y.Year, y.Month, y.Day, 10)))
         Assert.Equal(-1, DoTempCheckDataFile(2, DoMakeBeLinksFileFullPathTEMP(y.Year, y.Month, y.Day, 11)))
@@ -263,7 +233,7 @@ Public Class DataReadTests
         Loc_Ctl.Kill()
         Loc_Ctl.WaitForExit()
         Loc_Ctl = Nothing
-        Dim Msgs = DoOnDialog(Of FrmDemandRead)(Loc_Main.デマンドデータ取得ToolStripMenuItem,
+        Dim Msgs = DataViewTests.DoOnDialog(Of FrmDemandRead)(Loc_Main.デマンドデータ取得ToolStripMenuItem,
                                                Sub(d)
                                                    d.btnOK.PerformClick()
                                                    Assert.Equal(1, d.lstResult.Items.Count)

@@ -61,26 +61,7 @@ Public Class DataViewTests
 
     ' Clicks FrmMain's menu item; act runs on the dialog T once it is shown, then it is closed.
     Friend Shared Function DoOnDialog(Of T As Form)(ByVal item As ToolStripItem, ByVal act As Action(Of T)) As List(Of String)
-        Dim Err As Exception = Nothing
-        Dim tmr As New Timer With {.Interval = 100}
-        AddHandler tmr.Tick, Sub()
-                                 Dim d = Application.OpenForms.OfType(Of T)().FirstOrDefault()
-                                 If d Is Nothing OrElse Not d.Visible Then Exit Sub
-                                 tmr.Stop()
-                                 Try
-                                     act(d)
-                                 Catch ex As Exception
-                                     Err = ex
-                                 End Try
-                                 d.Close()
-                             End Sub
-        tmr.Start()
-        Try
-            Return TestUi.DoAnswerMessageBoxes(Sub() item.PerformClick())
-        Finally
-            tmr.Dispose()
-            If Err IsNot Nothing Then Throw New Exception("in the dialog", Err)
-        End Try
+        Return TestUi.DoAnswerMessageBoxes(Sub() TestUi.DoOnDialog(Of T)(Sub() item.PerformClick(), act))
     End Function
 
     ' 生データ表示(デマンド) (FrmMain's menu, no licence gate): a month with a file shows its

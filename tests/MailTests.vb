@@ -102,7 +102,7 @@ Public Class MailTests
                 Dim frm As FrmMain = StartTests.DoStartMain()
                 Dim Msgs As List(Of String) = Nothing
                 Try
-                    DoDriveDialog(Of FrmMailBaseInfSet)(
+                    TestUi.DoOnDialog(Of FrmMailBaseInfSet)(
                         Sub() frm.メール基本設定ToolStripMenuItem.PerformClick(),
                         Sub(dlg)
                             dlg.txtSMTPServer.Text = "127.0.0.1"
@@ -113,7 +113,7 @@ Public Class MailTests
                             dlg.chkMonthlyMail.Checked = True
                             dlg.btnOK.PerformClick()
                         End Sub)
-                    DoDriveDialog(Of FrmSENDTO)(
+                    TestUi.DoOnDialog(Of FrmSENDTO)(
                         Sub() frm.メール宛先設定ToolStripMenuItem.PerformClick(),
                         Sub(dlg)
                             Msgs = DoAnswerMessageBoxes(Sub()
@@ -163,7 +163,7 @@ Public Class MailTests
                     DoSetMail(Smtp.Port)
                     For Each bUp As Boolean In {True, False}
                         If Not bUp Then Smtp.Dispose()
-                        DoDriveDialog(Of FrmSendTestMail)(
+                        TestUi.DoOnDialog(Of FrmSendTestMail)(
                             Sub() frm.ToolStripButton4.PerformClick(),
                             Sub(dlg) Msgs.AddRange(DoAnswerMessageBoxes(Sub() dlg.btnOK.PerformClick())))
                         If bUp Then Assert.Contains("To: boss@example.com, ops@example.com", Smtp.DoGetMessage())

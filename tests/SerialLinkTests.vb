@@ -85,30 +85,7 @@ Public Class SerialLinkTests
 
     ' open shows a dialog with ShowDialog; act runs on it once shown. Returns the message boxes.
     Private Shared Function DoOnDialog(Of T As Form)(ByVal open As Action, ByVal act As Action(Of T)) As List(Of String)
-        Dim Err As Exception = Nothing
-        Dim Acted As Boolean = False
-        Dim tmr As New Timer With {.Interval = 100}
-        AddHandler tmr.Tick, Sub()
-                                 Dim d = Application.OpenForms.OfType(Of T)().FirstOrDefault()
-                                 If d Is Nothing OrElse Not d.Visible Then Exit Sub
-                                 tmr.Stop()
-                                 Acted = True
-                                 Try
-                                     act(d)
-                                 Catch ex As Exception
-                                     Err = ex
-                                 Finally
-                                     If d.Visible Then d.Close()
-                                 End Try
-                             End Sub
-        tmr.Start()
-        Try
-            DoOnDialog = TestUi.DoAnswerMessageBoxes(open)
-        Finally
-            tmr.Dispose()
-        End Try
-        If Err IsNot Nothing Then Throw New Exception("in the dialog", Err)
-        Assert.True(Acted, GetType(T).Name & " did not open")
+        Return TestUi.DoAnswerMessageBoxes(Sub() TestUi.DoOnDialog(Of T)(open, act))
     End Function
 
     Private Shared Function DoIni(ByVal sSection As String, ByVal sKey As String) As String

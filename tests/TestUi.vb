@@ -25,4 +25,34 @@ Public Module TestUi
         End Try
         Return Texts
     End Function
+
+    ' Runs open, which shows a dialog of type T modally; act runs on the dialog once it is shown,
+    ' then the dialog is closed. What act throws is thrown here; a dialog that never opens fails.
+    Public Sub DoOnDialog(Of T As Form)(ByVal open As Action, ByVal act As Action(Of T))
+        Dim Err As Exception = Nothing
+        Dim Acted As Boolean = False
+        Dim tmr As New Timer With {.Interval = 100}
+        AddHandler tmr.Tick, Sub()
+                                 Dim d = Application.OpenForms.OfType(Of T)().FirstOrDefault()
+                                 If d Is Nothing OrElse Not d.Visible Then Exit Sub
+                                 tmr.Stop()
+                                 Acted = True
+                                 Try
+                                     act(d)
+                                 Catch ex As Exception
+                                     Err = ex
+                                 Finally
+                                     If d.Visible Then d.Close()
+                                 End Try
+                             End Sub
+        tmr.Start()
+        Try
+            open()
+        Finally
+            tmr.Stop()
+            tmr.Dispose()
+        End Try
+        If Err IsNot Nothing Then Throw New Exception("in " & GetType(T).Name, Err)
+        Assert.True(Acted, GetType(T).Name & " did not open")
+    End Sub
 End Module
