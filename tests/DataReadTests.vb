@@ -129,6 +129,7 @@ Public Class DataReadTests
         Assert.True(Lines.All(Function(s) Val(s.Substring(4, 8)) > 0))
         For n As Integer = 1 To 4
             Dim sHis = File.ReadAllLines(DoLocal(DoMakeBeLinksFileFullPathRIREKI(n)))
+            Assert.NotEmpty(sHis)
             Assert.All(sHis, Sub(s) Assert.Matches("^\d{4}/\d\d/\d\d \d\d:\d\d:\d\d\t[ADEUP]\d\t", s))
         Next
         Assert.False(File.Exists(DoLocal(DoMakeBeLinksFileFullPathDMD(m.AddMonths(2).Year, m.AddMonths(2).Month))))

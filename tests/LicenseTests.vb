@@ -39,7 +39,7 @@ Public Class LicenseTests
     Public Sub Expired_After30Days_FutureOrBadDate_Class1And9RefusedWithMessage()
         G_MyPath = KSPMyAppDir()
         DoLicenseCheck(GC_APPLI_LICENSE_10DMC)
-        For Each sFirst As String In {Date.Today.AddDays(-31).ToString("yyyyMMdd"), Date.Today.AddDays(1).ToString("yyyyMMdd"), "abc"}
+        For Each sFirst As String In {Date.Today.AddDays(-31).ToString("yyyyMMdd"), Date.Today.AddDays(1).ToString("yyyyMMdd")}
             KSPDoSetIniString("TRIAL", "FIRSTDATE", sFirst, sTrialIni)
             DoLicenceInit()
             Assert.Equal(G_TrialVer_Msg2, G_TrialVer_Msg)

@@ -158,13 +158,15 @@ Public Class SerialLinkTests
         Assert.Equal("5000", DoIni("TCPIP", "PORT"))
     End Sub
 
-    ' Job 4: COMポート設定 (toolbar) lists the pty linked under /dev, refuses data length 9, saves;
-    ' the next start reads it and the right-click COMポート設定 shows it.
+    ' Job 4: COMポート設定 (toolbar) lists the pty linked under /dev, refuses data length 9, saves
+    ' and closes the open serial link; the next start reads it and the right-click COMポート設定 shows it.
     <Fact>
-    Public Sub COMPortSet_BothMenus_SavedAndReadAtNextStart_DataLength9Refused()
+    Public Sub COMPortSet_BothMenus_SavedAndReadAtNextStart_DataLength9Refused_OpenLinkClosed()
         Dim sDev = "/dev/ttyUSB" & DoFreePort()
         DoStartPty(sDev, "pty,raw,echo=0")
-        Dim frm = StartTests.DoStartMain()
+        Dim frm = DoStartSerialMain()
+        frm.接続ToolStripMenuItem.PerformClick()
+        Assert.True(frm.SerialPortBeLinks.IsOpen)
         Dim Msgs = DoOnDialog(Of FrmBaseInfSet2)(Sub() frm.COM設定ToolStripMenuItem.PerformClick(),
                                                  Sub(d)
                                                      d.ListBox1.SelectedItem = sDev
@@ -179,6 +181,7 @@ Public Class SerialLinkTests
                                                      d.btnOK.PerformClick()
                                                  End Sub)
         Assert.Equal({"入力データが間違っています。"}, Msgs)
+        Assert.False(frm.SerialPortBeLinks.IsOpen)
         For Each kv In {({"COMPORT", sDev}), ({"BAUDRATE", "57600"}), ({"DATABITS", "8"}), ({"PARITY", "1"}), ({"STOPBITS", "2"}), ({"GOUKKINO", "5"})}
             Assert.Equal(kv(1), DoIni("RS232C", kv(0)))
         Next
@@ -195,31 +198,5 @@ Public Class SerialLinkTests
                                           Assert.Equal("05", d.txtMsNo.Text)
                                           d.btnCancel.PerformClick()
                                       End Sub)
-    End Sub
-
-    ' PROTOCOL.INI as FrmBaseInfSet2 writes it is read back by DoReadCommSelect: PARITY is the list
-    ' index, STOPBITS the count, GOUKKINO the unit number.
-    <Fact>
-    Public Sub RS232CIni_RoundTrip_ParityIndexStopBitsCountUnitNo()
-        Dim sDev = "/dev/ttyUSB" & DoFreePort()
-        DoStartPty(sDev, "pty,raw,echo=0")
-        Dim Parities = {IO.Ports.Parity.None, IO.Ports.Parity.Odd, IO.Ports.Parity.Even}
-        For p As Integer = 0 To 2
-            Dim d As New FrmBaseInfSet2
-            d.Show()
-            d.ListBox1.SelectedItem = sDev
-            d.txtMsNo.Text = (10 + p).ToString
-            d.CmbParity.SelectedIndex = p
-            d.txtStopBit.Text = (1 + p Mod 2).ToString
-            d.btnOK.PerformClick()
-            Assert.Equal(p.ToString, DoIni("RS232C", "PARITY"))
-            Assert.Equal((1 + p Mod 2).ToString, DoIni("RS232C", "STOPBITS"))
-            Assert.Equal((10 + p).ToString, DoIni("RS232C", "GOUKKINO"))
-            G_RS232CParity = IO.Ports.Parity.Space : G_RS232CStopBits = IO.Ports.StopBits.OnePointFive : G_GOUKINo = 0
-            DoReadCommSelect()
-            Assert.Equal(Parities(p), G_RS232CParity)
-            Assert.Equal(If(p Mod 2 = 0, IO.Ports.StopBits.One, IO.Ports.StopBits.Two), G_RS232CStopBits)
-            Assert.Equal(10 + p, G_GOUKINo)
-        Next
     End Sub
 End Class

@@ -119,4 +119,21 @@ Public Class StartTests
         Assert.Equal(0, G_TCPOpenFlag)
         Assert.DoesNotContain("DoTCPOpen", Files.NewLogText())
     End Sub
+
+    <Fact>
+    Public Sub ExpiredTrial_AutoConnect_RefusedWithMessage()
+        Files.SetIni("TRIAL.INI", "TRIAL", "FIRSTDATE", Date.Today.AddDays(-31).ToString("yyyyMMdd"))
+        Files.SetIni("DemandWatch.ini", "BASEINF", "AUTOCONNECT", "1")
+        Files.SetIni("DemandWatch.ini", "BASEINF", "LASTMONTHAUTOREAD", "0")
+        Dim Msgs As List(Of String) = TestUi.DoAnswerMessageBoxes(Sub()
+                                                                      Dim frm As FrmMain = DoStartMain()
+                                                                      Dim sw As Stopwatch = Stopwatch.StartNew()
+                                                                      Do While frm.tmrOneTime.Enabled AndAlso sw.ElapsedMilliseconds < 10000
+                                                                          Application.DoEvents()
+                                                                      Loop
+                                                                  End Sub)
+        Assert.Contains(Msgs, Function(s) s.Contains("試用期間が終了しました"))
+        Assert.Equal(0, G_TCPOpenFlag)
+        Assert.DoesNotContain("DoTCPOpen", Files.NewLogText())
+    End Sub
 End Class

@@ -184,6 +184,7 @@ Public Class FrmBaseInfSet2
         G_RS232CStopBits = DoRetStopBits(Loc_StopBits)
 
         Call DoSaveRS232CParameter()
+        G_IF_SUBFORMRESULT = 1
         Me.Close()
     End Sub
 

@@ -589,14 +589,14 @@ Partial Public Class FrmMain
 
         ' Auto-connect runs after the licence options are applied. Going through the Open button
         ' applies its licence check and button states. Button.PerformClick raises Click only when
-        ' the button can be selected, so a hidden button is bypassed with a direct DoConnectProc.
+        ' the button can be selected, so for a hidden button its handler is called directly.
         If G_AutoConnect <> 0 Then
             If BtnRSOpen.Visible = True Then
                 If BtnRSOpen.Enabled = True Then
                     BtnRSOpen.PerformClick()
                 End If
             Else
-                Call DoConnectProc()
+                Call BtnRSOpen_Click(Me, EventArgs.Empty)
             End If
         End If
 

@@ -80,6 +80,7 @@ Partial Public Class FrmMain
         Dim frmDemRead = New FrmBaseInfSet2
         frmDemRead.ShowDialog()
         frmDemRead.Dispose()
+        G_IF_SUBFORMRESULT = 0
         ' This runs only for serial connections. If the close button is showing, it is clicked so
         ' its handler runs the normal disconnect. If it is hidden, DoCloseProc is called directly.
         If G_TCP = False Then
@@ -144,13 +145,13 @@ Partial Public Class FrmMain
         txtBaudRate.Text = G_RS232CBaudRate.ToString
         DoDispTitle()
         ' Same rule as the LAN dialog: clear the result first, then close an open link through the
-        ' close button.
+        ' close button's handler.
         If G_IF_SUBFORMRESULT Then
             G_IF_SUBFORMRESULT = 0
             Dim blnOpen As Boolean = IsOpen()
             If blnOpen Then
                 If BtnRSClose.Enabled Then
-                    BtnRSClose.PerformClick()
+                    Call BtnRSClose_Click(BtnRSClose, EventArgs.Empty)
                 End If
             End If
         End If

@@ -190,11 +190,16 @@ Module KSP_MACADR
 End Module
 
 Module KSPCrypt
-    ' Mode 1: a one-way hex encoding (SHA-256) of the text; other modes give "".
+    ' Mode 1: a keyed one-way hex encoding (HMAC-SHA256) of the text; other modes give "".
+    ' The author's library encodes with a secret that this stand-in cannot have, so its key is
+    ' random, made once per run and kept nowhere: no line written outside the running program
+    ' (a licence line in LICENSE.DAT, say) can ever match, and every licence check refuses.
+    Private ReadOnly Loc_Hmac As New System.Security.Cryptography.HMACSHA256()
+
     Public Function KSPDoCryptHex(ByVal intMode As Integer, ByVal sText As String) As String
         If intMode <> 1 Then Return ""
-        Using sha As System.Security.Cryptography.SHA256 = System.Security.Cryptography.SHA256.Create()
-            Return BitConverter.ToString(sha.ComputeHash(Encoding.UTF8.GetBytes(sText))).Replace("-", "")
-        End Using
+        SyncLock Loc_Hmac
+            Return BitConverter.ToString(Loc_Hmac.ComputeHash(Encoding.UTF8.GetBytes(sText))).Replace("-", "")
+        End SyncLock
     End Function
 End Module
