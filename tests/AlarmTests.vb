@@ -51,15 +51,8 @@ Public Class AlarmTests
         Dim sWav As String = Path.Combine(KSPMyAppDir(), "alarmtest.wav")
         Dim sOut As String = Path.GetTempFileName()
         File.Delete(sOut)
-        Environment.SetEnvironmentVariable("ALSA_CONFIG_PATH", "/usr/share/alsa/alsa.conf:" & Path.GetFullPath(Path.Combine(KSPMyAppDir(), "../../../../stubs/alsa/asound.conf")))
-        Environment.SetEnvironmentVariable("PLAYWAV_SOUND_OUT", sOut)
-        Dim Samples(7999) As Byte
-        Call New Random(7).NextBytes(Samples)
-        Using w As New BinaryWriter(File.Create(sWav))
-            w.Write("RIFF".ToCharArray()) : w.Write(36 + Samples.Length) : w.Write("WAVEfmt ".ToCharArray())
-            w.Write(16) : w.Write(1S) : w.Write(1S) : w.Write(8000) : w.Write(16000) : w.Write(2S) : w.Write(16S)
-            w.Write("data".ToCharArray()) : w.Write(Samples.Length) : w.Write(Samples)
-        End Using
+        DoSoundToFile(sOut)
+        Dim Samples As Byte() = DoMakeWav(sWav)
         Dim sWavs() As String = {G_WAV_ALARM_CHUUI, G_WAV_ALARM_KEIKAI, G_WAV_ALARM_GENKAI}
         DoWithIniFiles(
             Sub()
@@ -94,13 +87,7 @@ Public Class AlarmTests
                     Finally
                         frm.Close()
                         G_WAV_ALARM_CHUUI = sWavs(0) : G_WAV_ALARM_KEIKAI = sWavs(1) : G_WAV_ALARM_GENKAI = sWavs(2)
-                        ' A PlayWav.exe still playing is ended (found by its file).
-                        For Each sDir In Directory.GetDirectories("/proc")
-                            Try
-                                If File.ReadAllText(sDir & "/cmdline").Contains(sWav) Then Process.GetProcessById(CInt(Path.GetFileName(sDir))).Kill()
-                            Catch ex As Exception
-                            End Try
-                        Next
+                        DoEndPlayWav(sWav)
                         File.Delete(sWav)
                         File.Delete(sOut)
                     End Try

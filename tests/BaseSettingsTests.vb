@@ -29,18 +29,6 @@ Public Class BaseSettingsTests
         Return KSPDoGetIniString(sSection, sKey, "(none)", G_MyPath & "\" & sFile)
     End Function
 
-    ' A WAV of 1 second (8 kHz, 16 bit, mono) of random samples; returns the samples.
-    Private Shared Function DoMakeWav(ByVal sFile As String) As Byte()
-        Dim Data(15999) As Byte
-        Call New Random(8).NextBytes(Data)
-        Using w As New BinaryWriter(File.Create(sFile))
-            w.Write("RIFF".ToCharArray()) : w.Write(36 + Data.Length) : w.Write("WAVEfmt ".ToCharArray())
-            w.Write(16) : w.Write(1S) : w.Write(1S) : w.Write(8000) : w.Write(16000) : w.Write(2S) : w.Write(16S)
-            w.Write("data".ToCharArray()) : w.Write(Data.Length) : w.Write(Data)
-        End Using
-        Return Data
-    End Function
-
     ' The samples that reached the ALSA stand-in's file (waits up to 10 s for intLen bytes).
     Private Shared Function DoWaitSound(ByVal sOut As String, ByVal intLen As Integer) As Byte()
         For i As Integer = 1 To 100
@@ -57,19 +45,6 @@ Public Class BaseSettingsTests
         GetType(Control).GetMethod("OnDragDrop", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(box, {ev})
     End Sub
 
-    ' Ends the PlayWav.exe that the dialog started for sFile (by its process id).
-    Private Shared Sub DoEndPlayWav(ByVal sFile As String)
-        For Each sDir In Directory.GetDirectories("/proc")
-            Dim intId As Integer
-            If Integer.TryParse(Path.GetFileName(sDir), intId) AndAlso File.Exists(sDir & "/cmdline") Then
-                Try
-                    If File.ReadAllText(sDir & "/cmdline").Contains(sFile) Then Process.GetProcessById(intId).Kill()
-                Catch ex As Exception
-                End Try
-            End If
-        Next
-    End Sub
-
     ' Job 1: the toolbar's 基本設定 and the right-click 基本設定 both open FrmBaseInfSet1; a sound
     ' file dropped on its box is played by 試聴 through PlayWav.exe (ALSA stand-in).
     <Fact>
@@ -82,8 +57,7 @@ Public Class BaseSettingsTests
                 Dim sWav As String = Path.Combine(G_MyPath, "i8try_" & Guid.NewGuid().ToString("N") & ".wav")
                 Dim sOut As String = sWav & ".raw"
                 Dim Samples As Byte() = DoMakeWav(sWav)
-                Environment.SetEnvironmentVariable("ALSA_CONFIG_PATH", "/usr/share/alsa/alsa.conf:" & Path.GetFullPath(Path.Combine(G_MyPath, "../../../../stubs/alsa/asound.conf")))
-                Environment.SetEnvironmentVariable("PLAYWAV_SOUND_OUT", sOut)
+                DoSoundToFile(sOut)
                 AddHandler f.picProgress.Paint, Sub() Paints += 1
                 Try
                     Dim Msgs = TestUi.DoAnswerMessageBoxes(

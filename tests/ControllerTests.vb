@@ -65,16 +65,6 @@ Public Class ControllerTests
         End SyncLock
     End Function
 
-    Private Function DoWait(ByVal cond As Func(Of Boolean), ByVal intMs As Integer) As Boolean
-        Dim sw As Stopwatch = Stopwatch.StartNew()
-        Do Until cond()
-            If sw.ElapsedMilliseconds > intMs Then Return False
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        Loop
-        Return True
-    End Function
-
     ' FrmMain with the link pointed at the stand-in (protocol INI and G_IP00/G_PORT00).
     Private Function DoOpenMain(Optional ByVal intAutoConnect As Integer = 0, Optional ByVal intDebug2 As Integer = 0) As FrmMain
         DoSetIni(GC_PROTOCOL_INIFILE, "COMMSELECT", "TCP", 1)

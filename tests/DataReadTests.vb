@@ -91,14 +91,6 @@ Public Class DataReadTests
         Loc_Main.Dispose()
         Loc_Main = Nothing
     End Sub
-    Private Shared Sub DoWait(ByVal intMs As Integer, ByVal fnDone As Func(Of Boolean))
-        Dim sw = Stopwatch.StartNew()
-        Do While sw.ElapsedMilliseconds < intMs AndAlso Not fnDone()
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        Loop
-    End Sub
-
     Private Shared Sub DoRange(ByVal d As FrmEcoRead, ByVal dtFrom As Date, ByVal dtTo As Date, ByVal intCHFrom As Integer, ByVal intCHTo As Integer)
         d.dtpFrom.Value = dtFrom
         d.dtpTo.Value = dtTo
@@ -173,7 +165,7 @@ Public Class DataReadTests
     Public Sub MonthlyAutoRead_AtStart_OnlyOncePerMonth()
         DoSetIni("LASTMONTHAUTOREAD", "1")
         DoStart()
-        DoWait(120000, Function() DoEventIni("LASTMONTHEXECDATE") = KSPToday2())
+        DoWait(Function() DoEventIni("LASTMONTHEXECDATE") = KSPToday2(), 120000)
         Assert.Equal(KSPToday2(), DoEventIni("LASTMONTHEXECDATE"))
         Assert.Empty(Application.OpenForms.OfType(Of FrmEcoRead)())
         Dim m As Date = Today.AddDays(1 - Today.Day).AddMonths(-1)
@@ -188,7 +180,7 @@ Public Class DataReadTests
         File.Delete(sDMD)
         Dim n0 As Integer = DoRequests("GTMD") + DoRequests("E101GL")
         DoShowMain()
-        DoWait(3000, Function() False)
+        DoWait(Function() False, 3000)
         Assert.False(File.Exists(sDMD))
         Assert.Equal(n0, DoRequests("GTMD") + DoRequests("E101GL"))
     End Sub

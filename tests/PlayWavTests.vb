@@ -7,25 +7,12 @@ Public Class PlayWavTests
     Private ReadOnly Loc_Out As String = Path.Combine(Path.GetTempPath(), "playwav_" & Guid.NewGuid().ToString("N") & ".raw")
 
     Public Sub New()
-        Environment.SetEnvironmentVariable("ALSA_CONFIG_PATH", "/usr/share/alsa/alsa.conf:" & Path.GetFullPath(Path.Combine(Loc_Dir, "../../../../stubs/alsa/asound.conf")))
-        Environment.SetEnvironmentVariable("PLAYWAV_SOUND_OUT", Loc_Out)
+        DoSoundToFile(Loc_Out)
         Environment.SetEnvironmentVariable("MONO_IOMAP", "all")
     End Sub
 
-    ' A WAV of 1 second (8 kHz, 16 bit, mono) in the exe folder; returns its samples.
-    Private Function DoMakeWav(ByVal sName As String) As Byte()
-        Dim data(15999) As Byte
-        Call New Random(1).NextBytes(data)
-        Using w As New BinaryWriter(File.Create(Path.Combine(Loc_Dir, sName)))
-            w.Write("RIFF".ToCharArray()) : w.Write(36 + data.Length) : w.Write("WAVEfmt ".ToCharArray())
-            w.Write(16) : w.Write(1S) : w.Write(1S) : w.Write(8000) : w.Write(16000) : w.Write(2S) : w.Write(16S)
-            w.Write("data".ToCharArray()) : w.Write(data.Length) : w.Write(data)
-        End Using
-        Return data
-    End Function
-
     Private Function DoMakeMp3(ByVal sName As String) As Byte()
-        Dim data As Byte() = DoMakeWav("mp3src.wav")
+        Dim data As Byte() = DoMakeWav(Path.Combine(Loc_Dir, "mp3src.wav"))
         Process.Start("lame", "--quiet """ & Path.Combine(Loc_Dir, "mp3src.wav") & """ """ & Path.Combine(Loc_Dir, sName) & """").WaitForExit()
         Return data
     End Function
@@ -49,7 +36,7 @@ Public Class PlayWavTests
     ' Job 1: a relative name is taken from the exe folder; the WAV's samples reach the device.
     <Fact>
     Public Sub WavByRelativeName_PlaysItsSamples()
-        Dim data As Byte() = DoMakeWav("t1.wav")
+        Dim data As Byte() = DoMakeWav(Path.Combine(Loc_Dir, "t1.wav"))
         Try
             Assert.True(DoRunPlayWav("t1.wav 1"))
             Dim outData As Byte() = File.ReadAllBytes(Loc_Out)
@@ -75,7 +62,7 @@ Public Class PlayWavTests
     ' A file that isn't there, or another PlayWav running, ends the program with nothing played.
     <Fact>
     Public Sub MissingFileOrSecondRun_EndsWithNothingPlayed()
-        DoMakeWav("t3.wav")
+        DoMakeWav(Path.Combine(Loc_Dir, "t3.wav"))
         Dim first As Process = Nothing
         Try
             Assert.True(DoRunPlayWav("nothere.wav 1"))

@@ -54,16 +54,6 @@ Public Class PowerMeterTests
         G_MyMode = 0
     End Sub
 
-    Private Shared Function DoWait(ByVal cond As Func(Of Boolean), ByVal intMs As Integer) As Boolean
-        Dim sw As Stopwatch = Stopwatch.StartNew()
-        Do Until cond()
-            If sw.ElapsedMilliseconds > intMs Then Return False
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        Loop
-        Return True
-    End Function
-
     ' Power-meter mode, the comm monitor on, no monthly read at start, the link (TCP/IP or RS-232C)
     ' to the stand-in; then FrmMain connects as 接続 does behind its licence check.
     Private Function DoStartConnected(ByVal intTCP As Integer, ByVal intPort As Integer) As FrmMain

@@ -33,14 +33,6 @@ Public Class SerialLinkTests
         l.Stop()
     End Function
 
-    Private Shared Sub DoWait(ByVal intMs As Integer, ByVal fnDone As Func(Of Boolean))
-        Dim sw = Stopwatch.StartNew()
-        Do While sw.ElapsedMilliseconds < intMs AndAlso Not fnDone()
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        Loop
-    End Sub
-
     Private Function DoCtlLines(ByVal sPart As String) As List(Of String)
         SyncLock Loc_CtlOut
             Return Loc_CtlOut.Where(Function(s) s.Contains(sPart)).ToList()
@@ -60,14 +52,14 @@ Public Class SerialLinkTests
                                              End SyncLock
                                          End Sub
         p.BeginOutputReadLine()
-        DoWait(20000, Function() DoCtlLines("listening").Count > 0)
+        DoWait(Function() DoCtlLines("listening").Count > 0, 20000)
     End Sub
 
     ' socat with a pty linked at sLink as its first address.
     Private Sub DoStartPty(ByVal sLink As String, ByVal sOther As String)
         Loc_Links.Add(sLink)
         Loc_Procs.Add(Process.Start(New ProcessStartInfo("socat", "pty,raw,echo=0,link=" & sLink & " " & sOther) With {.UseShellExecute = False}))
-        DoWait(5000, Function() File.Exists(sLink))
+        DoWait(Function() File.Exists(sLink), 5000)
         Assert.True(File.Exists(sLink), "no pty")
     End Sub
 
@@ -98,7 +90,7 @@ Public Class SerialLinkTests
         Dim frm = DoStartSerialMain()
         frm.接続ToolStripMenuItem.PerformClick()
         Assert.True(frm.SerialPortBeLinks.IsOpen)
-        DoWait(20000, Function() frm.lblTime.Text.Length = 8 AndAlso DoCtlLines("," & frm.lblTime.Text).Count > 0)
+        DoWait(Function() frm.lblTime.Text.Length = 8 AndAlso DoCtlLines("," & frm.lblTime.Text).Count > 0, 20000)
         ' D,ALM,ALF,VDM,VYS,ZAN,yyyy/MM/dd,HH:mm:ss  (kW x10)
         Dim f = DoCtlLines("-> D,").Last(Function(s) s.EndsWith("," & frm.lblTime.Text)).Split(","c)
         Assert.Equal((Val(f(3)) / 10).ToString("###0.0") & "_kw", frm.txtDMVal.Text)
@@ -145,7 +137,7 @@ Public Class SerialLinkTests
         Assert.Contains("[IP=127.0.0.1,PORT#=" & Loc_Port & "]", frm.Text)
         frm.接続ToolStripMenuItem.PerformClick()
         Assert.Equal(1, G_TCPOpenFlag)
-        DoWait(10000, Function() DoCtlLines("<- GTDM").Count > 0)
+        DoWait(Function() DoCtlLines("<- GTDM").Count > 0, 10000)
         Assert.NotEmpty(DoCtlLines("<- GTDM"))
         DoOnDialog(Of FrmLANSet)(Sub() frm.TCPIP設定ToolStripMenuItem.PerformClick(), Sub(d) d.btnOK.PerformClick())
         Assert.Equal(1, G_TCPOpenFlag)

@@ -127,10 +127,7 @@ Public Class StartTests
         Files.SetIni("DemandWatch.ini", "BASEINF", "LASTMONTHAUTOREAD", "0")
         Dim Msgs As List(Of String) = TestUi.DoAnswerMessageBoxes(Sub()
                                                                       Dim frm As FrmMain = DoStartMain()
-                                                                      Dim sw As Stopwatch = Stopwatch.StartNew()
-                                                                      Do While frm.tmrOneTime.Enabled AndAlso sw.ElapsedMilliseconds < 10000
-                                                                          Application.DoEvents()
-                                                                      Loop
+                                                                      TestUi.DoWait(Function() Not frm.tmrOneTime.Enabled, 10000)
                                                                   End Sub)
         Assert.Contains(Msgs, Function(s) s.Contains("試用期間が終了しました"))
         Assert.Equal(0, G_TCPOpenFlag)

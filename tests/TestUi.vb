@@ -55,4 +55,47 @@ Public Module TestUi
         If Err IsNot Nothing Then Throw New Exception("in " & GetType(T).Name, Err)
         Assert.True(Acted, GetType(T).Name & " did not open")
     End Sub
+
+    ' Runs the message loop until cond holds or intMs have passed; true when cond held.
+    Public Function DoWait(ByVal cond As Func(Of Boolean), ByVal intMs As Integer) As Boolean
+        Dim sw As Stopwatch = Stopwatch.StartNew()
+        Do Until cond()
+            If sw.ElapsedMilliseconds > intMs Then Return False
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+        Return True
+    End Function
+
+    ' A WAV of 1 second (8 kHz, 16 bit, mono) of random samples; returns the samples.
+    Public Function DoMakeWav(ByVal sFile As String) As Byte()
+        Dim Data(15999) As Byte
+        Call New Random(8).NextBytes(Data)
+        Using w As New BinaryWriter(File.Create(sFile))
+            w.Write("RIFF".ToCharArray()) : w.Write(36 + Data.Length) : w.Write("WAVEfmt ".ToCharArray())
+            w.Write(16) : w.Write(1S) : w.Write(1S) : w.Write(8000) : w.Write(16000) : w.Write(2S) : w.Write(16S)
+            w.Write("data".ToCharArray()) : w.Write(Data.Length) : w.Write(Data)
+        End Using
+        Return Data
+    End Function
+
+    ' A PlayWav.exe started from now on plays to the ALSA stand-in (stubs/alsa), which writes the
+    ' samples to sOut.
+    Public Sub DoSoundToFile(ByVal sOut As String)
+        Environment.SetEnvironmentVariable("ALSA_CONFIG_PATH", "/usr/share/alsa/alsa.conf:" & Path.GetFullPath(Path.Combine(ObbeVan.KSPMyAppDir(), "../../../../stubs/alsa/asound.conf")))
+        Environment.SetEnvironmentVariable("PLAYWAV_SOUND_OUT", sOut)
+    End Sub
+
+    ' Ends a PlayWav.exe still playing sFile (found by its command line).
+    Public Sub DoEndPlayWav(ByVal sFile As String)
+        For Each sDir In Directory.GetDirectories("/proc")
+            Dim intId As Integer
+            If Integer.TryParse(Path.GetFileName(sDir), intId) AndAlso File.Exists(sDir & "/cmdline") Then
+                Try
+                    If File.ReadAllText(sDir & "/cmdline").Contains(sFile) Then Process.GetProcessById(intId).Kill()
+                Catch ex As Exception
+                End Try
+            End If
+        Next
+    End Sub
 End Module
