@@ -140,7 +140,7 @@ Public Class BaseSettingsTests
     End Sub
 
     ' Job 3: the daily read at a set time (and the power factor) saved and read back at the next
-    ' start; an hour outside InitDefault's range is refused.
+    ' start; an hour outside InitDefault's range is refused; an empty power factor reads as 0.
     <Fact>
     Public Sub GetDataPara_DailyReadTimeSavedAndReadAtNextStart()
         DoWithFilesKept(
@@ -165,6 +165,9 @@ Public Class BaseSettingsTests
                     Assert.Equal(45, G_LastDayAutoMINU)
                     Assert.Equal(85, G_RIKIRITU)
                     Assert.Equal(0.85, G_PowerRate, 6)
+                    KSPDoSetIniString("BASEINF", "POWERFACTOR", "", G_MyPath & "\DemandWatch.ini")
+                    ModMain.Init("DemandSurvei")
+                    Assert.Equal(0, G_RIKIRITU)
                 Finally
                     G_LastDayAutoRecv = 1 : G_LastDayAutoHOUR = 0 : G_LastDayAutoMINU = 15 : G_RIKIRITU = 92 : G_PowerRate = 0.92
                 End Try

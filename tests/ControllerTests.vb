@@ -102,7 +102,8 @@ Public Class ControllerTests
                                                                Dim f() As String = s.Split(","c)
                                                                Return (Val(f(3)) / 10).ToString("###0.0") & "_kw|" & (Val(f(4)) / 10).ToString("###0.0") & "_kw|" & f(5) & "_Min|" & f(6) & "|" & f(7)
                                                            End Function))
-        ' The graph painted with the points received differs from the empty graph.
+        ' The graph painted with the points received differs from the empty graph (once they span
+        ' a pixel: an hour is some 220 pixels wide).
         Dim Paint As Func(Of String) = Function()
                                            Using bmp As New Bitmap(frm.picGraph.Width, frm.picGraph.Height), g As Graphics = Graphics.FromImage(bmp)
                                                GetType(Control).GetMethod("OnPaint", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm.picGraph, {New PaintEventArgs(g, New Rectangle(0, 0, bmp.Width, bmp.Height))})
@@ -115,11 +116,14 @@ Public Class ControllerTests
                                                Return sb.ToString()
                                            End Using
                                        End Function
-        Dim sDrawn As String = Paint()
-        Dim intCount As Integer = G_DMDataCount
-        G_DMDataCount = 0
-        Assert.NotEqual(Paint(), sDrawn)
-        G_DMDataCount = intCount
+        Assert.True(DoWait(Function()
+                               Dim sDrawn As String = Paint()
+                               Dim intCount As Integer = G_DMDataCount
+                               G_DMDataCount = 0
+                               Dim sEmpty As String = Paint()
+                               G_DMDataCount = intCount
+                               Return sEmpty <> sDrawn
+                           End Function, 30000), "graph not drawn")
     End Sub
 
     <Fact>

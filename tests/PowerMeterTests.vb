@@ -149,7 +149,8 @@ Public Class PowerMeterTests
     End Sub
 
     ' The read command and its BCC; the reply's registers (low byte first, low word first) and
-    ' scales; a wrong BCC and an error response are logged and queue nothing.
+    ' scales; a wrong BCC, an error response and a reply shorter than the registers read are logged
+    ' and queue nothing.
     <Fact>
     Public Sub Command_ReplyDecoding_BccAndErrorReplies()
         Assert.Equal("%01#RDD0020000206" & "53" & vbCr, DoMEWTOCOL_MakeCMD_RD(1, 200, 7))
@@ -165,10 +166,12 @@ Public Class PowerMeterTests
 
         DoReceive(sGood & "00" & vbCr)
         DoReceive("%01!61" & DoBCC("%01!61") & vbCr)
+        DoReceive("%01$RD4E61BC00" & DoBCC("%01$RD4E61BC00") & vbCr)
         Assert.Equal(0, DoRetQueueCntRecvBeLinks())
         Dim sLog As String = Files.NewLogText()
         Assert.Contains("#ECOPWMETER#$$$$$$$$$$$$BCC-ERR", sLog)
         Assert.Contains("#ECOPWMETER#$$$$$$$$$$$$DATA-LENGTH-ERR Length[0]", sLog)
+        Assert.Contains("#ECOPWMETER#$$$$$$$$$$$$DATA-LENGTH-ERR Length[8]", sLog)
 
         DoReceive(sGood.Replace("1100", "1200") & DoBCC(sGood.Replace("1100", "1200")) & vbCr)
         Assert.Equal("#ECOPWMETER#,123456.8,18.0,654.3,12.3", DoGetQueueRecvBeLinks())

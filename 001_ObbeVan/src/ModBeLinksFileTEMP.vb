@@ -598,6 +598,7 @@ Module ModBeLinksFileTEMP
         Catch ex As Exception
             Dim sMsg As String = ex.Message
             KSPWrite_Logging(G_MyLOGLevelNow, 2, "ERR:ModCSVOut.DoSaveCSVFile_Sub:" & sMsg)
+            intRtn = -1
 
             If intLineCount > 0 Then
                 oWriter.Close()

@@ -247,9 +247,9 @@ Module ModDataPath
             Case 0
                 ' use FF cnfg setting IP ADDR
             Case 1 To ModDataPath.GC_FOLDERNO_MAX
-                ' The slot's own values are used if either the IP or the port is set, even when
-                ' the other one is empty. Group 0 and unset slots fall back to G_IP00.
-                If G_FolderIPADR(intGRPNo).Length < 1 And G_FolderPORT(intGRPNo) < 1 Then
+                ' The slot's IP is used when it is set. Group 0 and a slot with no IP fall back to
+                ' G_IP00.
+                If G_FolderIPADR(intGRPNo).Length < 1 Then
                     'use FF cnfg setting IP ADDR
                 Else
                     Return G_FolderIPADR(intGRPNo)
@@ -273,9 +273,9 @@ Module ModDataPath
             Case 0
                 ' use FF cnfg setting PORT
             Case 1 To ModDataPath.GC_FOLDERNO_MAX
-                ' The same pairing rule as DoMultiGRP_RetIP applies. The result falls back to
-                ' G_PORT00 only when both the IP and the port are unset.
-                If G_FolderIPADR(intGRPNo).Length < 1 And G_FolderPORT(intGRPNo) < 1 Then
+                ' The slot's port is used only when both its IP and its port are set; otherwise
+                ' the result falls back to G_PORT00.
+                If G_FolderIPADR(intGRPNo).Length < 1 Or G_FolderPORT(intGRPNo) < 1 Then
                     'Not existent at FOLDER.INI and so use FF cnfg setting PORT
                 Else
                     Return G_FolderPORT(intGRPNo)

@@ -160,9 +160,8 @@ Module ModMain
         G_NumKOKI = CInt(Val(KSPDoGetIniString(strSection, strKeyword, G_NumKOKI.ToString, strInifile)))
 
         strKeyword = "POWERFACTOR"
-        ' Unlike the other reads, this has no Val, so CInt converts the text directly. The rate is
-        ' a fraction: 85 gives 0.85.
-        G_RIKIRITU = CInt((KSPDoGetIniString(strSection, strKeyword, G_RIKIRITU.ToString, strInifile)))
+        ' The rate is a fraction: 85 gives 0.85.
+        G_RIKIRITU = CInt(Val(KSPDoGetIniString(strSection, strKeyword, G_RIKIRITU.ToString, strInifile)))
         G_PowerRate = G_RIKIRITU / 100
 
         strKeyword = "DEMANDMAX"

@@ -140,6 +140,7 @@ Module ModProtocolECOPOWERMETER
                         iRetCode = DoRetEcoPowerMeterData(sRcv)
 
                         G_Protocol_MEWTOCOLSavDataCnt = 0
+                        If iRetCode <> 0 Then Exit Select
 
                         sDT = "#ECOPWMETER#," & Loc_EcoPowerMeterValue(1).ToString("0.0")
                         If Loc_EcoPowerMeterValueNum > 1 Then
@@ -165,7 +166,7 @@ Module ModProtocolECOPOWERMETER
         '	ERR PROC
         Select Case iRetCode
             Case 0 'OK
-            Case 1
+            Case 1, -1
                 KSPWrite_Logging(G_MyLOGLevelNow, 2, GC_ECOPWMETER_HEADER & GC_ErrString & "DATA-LENGTH-ERR Length[" & iRcvLen.ToString & "]")
                 G_Protocol_Phase = GC_Protocol_Phase_ERR
             Case 2

@@ -48,6 +48,9 @@ Public Class clsGraphProgressView
         PicHeight = pict.Height
         PicWidth = pict.Width
         e.Graphics.Clear((Loc_COL_GRAPHBACK))
+        Fnt.Dispose()
+        ForeBrush.Dispose()
+        BackBrush.Dispose()
 
         InitFlag = True
     End Sub
@@ -66,6 +69,8 @@ Public Class clsGraphProgressView
         brushAlarm = New SolidBrush(Loc_COL_MOJI)
         penAlarm = New Pen(Loc_COL_ALARM, 1)
         Dim sf As New StringFormat
+        Dim brushJISSEKI As New SolidBrush(Loc_COL_GRAPHFORE_RE)
+        Dim brushYOKOKU As New SolidBrush(Loc_COL_GRAPHFORE_YS)
 
         Try
             ' Stored in fields first because DoConvValue4Graph reads Loc_dblDMDMax.
@@ -78,9 +83,6 @@ Public Class clsGraphProgressView
             ' Must run before any DoConvValue4Graph call, because it sets PicHeight from the
             ' picture box.
             DrawGraphProgressInit(pict, e)
-
-            Dim brushJISSEKI As New SolidBrush(Loc_COL_GRAPHFORE_RE)
-            Dim brushYOKOKU As New SolidBrush(Loc_COL_GRAPHFORE_YS)
 
             Dim intVal1 As Integer          ' 実績デマンドレベル変換値
             Dim intVal2 As Integer          ' 予測デマンドレベル変換値
@@ -133,14 +135,15 @@ Public Class clsGraphProgressView
             Dim str3 As String = Loc_dblDMDMax.ToString
             e.Graphics.DrawString(str3, Fnt, brushAlarm, gamenpos_keikai, MARGIN)
 
+        Catch ex As Exception
+            KSPWrite_Logging(G_MyLOGLevelNow, 2, "ERR:clsGraphView.DrawGraphDMDWatch:" & ex.Message)
+        Finally
             sf.Dispose()
             Fnt.Dispose()
             brushAlarm.Dispose()
             penAlarm.Dispose()
             brushJISSEKI.Dispose()
             brushYOKOKU.Dispose()
-        Catch ex As Exception
-            KSPWrite_Logging(G_MyLOGLevelNow, 2, "ERR:clsGraphView.DrawGraphDMDWatch:" & ex.Message)
         End Try
 
     End Sub
@@ -276,6 +279,11 @@ Public Class clsGraphView
             End If
             e.Graphics.DrawLine(HasenPen, X, GAreaY1, X, GAreaY2)
         Next
+        Fnt.Dispose()
+        ForeBrush.Dispose()
+        BackBrush.Dispose()
+        WakuPen.Dispose()
+        HasenPen.Dispose()
         InitFlag = True
     End Sub
 
@@ -352,10 +360,11 @@ Public Class clsGraphView
                 X4 = X3
                 Y4 = Y3
             Next
-            penDM.Dispose()
-            penYS.Dispose()
         Catch ex As Exception
             KSPWrite_Logging(G_MyLOGLevelNow, 2, "ERR:clsGraphView.DrawGraphDMDWatch:" & ex.Message)
+        Finally
+            If penDM IsNot Nothing Then penDM.Dispose()
+            If penYS IsNot Nothing Then penYS.Dispose()
         End Try
 
     End Sub

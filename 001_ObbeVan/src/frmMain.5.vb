@@ -524,22 +524,23 @@ Partial Public Class FrmMain
 
         Try
             With SerialPortBeLinks
+                If .IsOpen Then
+                    DoDispText("接続済です")
+                    Return -1
+                End If
+
                 .PortName = G_ConnectRS232C_Port
                 .BaudRate = G_RS232CBaudRate
                 .DataBits = G_RS232CDataBits
                 .Parity = G_RS232CParity
                 .StopBits = G_RS232CStopBits
 
-                If .IsOpen Then
-                    DoDispText("接続済です")
-                    Return -1
-                End If
-
                 strMsg = "COMポートオープン"
                 KSPLogging(strMsg)
                 DoDispText(strMsg)
                 ' The handler is attached before Open, so bytes arriving right after opening are
                 ' not missed.
+                RemoveHandler SerialPortBeLinks.DataReceived, AddressOf SerialPortBeLinks_DataReceived
                 AddHandler SerialPortBeLinks.DataReceived, AddressOf SerialPortBeLinks_DataReceived
                 .Open()
 
@@ -634,7 +635,7 @@ Partial Public Class FrmMain
         tmrTCP.Enabled = False
 
         Try
-            If G_TCPOpenFlag Then
+            If objTcpClient IsNot Nothing Then
                 objTcpClient.Close()
                 objNetStream = Nothing
             End If
@@ -789,7 +790,7 @@ Partial Public Class FrmMain
         DoRetDispWords = strRet
     End Function
     Public Sub DoDispSendRecvText(ByVal sMsg1 As String)
-        Dim bytNUM As Byte
+        Dim bytNUM As Integer
         Dim strA As String
         Dim I As Integer
         strA = ""
