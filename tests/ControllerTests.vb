@@ -116,14 +116,11 @@ Public Class ControllerTests
                                                Return sb.ToString()
                                            End Using
                                        End Function
-        Assert.True(DoWait(Function()
-                               Dim sDrawn As String = Paint()
-                               Dim intCount As Integer = G_DMDataCount
-                               G_DMDataCount = 0
-                               Dim sEmpty As String = Paint()
-                               G_DMDataCount = intCount
-                               Return sEmpty <> sDrawn
-                           End Function, 30000), "graph not drawn")
+        Dim intCount As Integer = G_DMDataCount
+        G_DMDataCount = 0
+        Dim sEmpty As String = Paint()
+        G_DMDataCount = intCount
+        Assert.True(DoWait(Function() Paint() <> sEmpty, 30000), "graph not drawn")
     End Sub
 
     <Fact>

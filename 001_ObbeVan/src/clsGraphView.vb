@@ -295,6 +295,8 @@ Public Class clsGraphView
         Dim dblYS As Double
         Dim penYS As Pen
         Dim X3, X4, Y3, Y4, idx As Integer
+        penDM = New Pen(Color.ForestGreen, 2)
+        penYS = New Pen(Color.Blue, 2)
 
         Try
             X1 = 0
@@ -311,8 +313,6 @@ Public Class clsGraphView
             ' A flag of 0 draws no axis labels and sets all margins to 2. These margin fields keep
             ' that value afterwards.
             DrawGraphDmdWatchInit(pict, e, intDrawStrFlag)
-            penDM = New Pen(Color.ForestGreen, 2)
-            penYS = New Pen(Color.Blue, 2)
             For idx = 1 To G_DMDataCount
                 If G_DMData(idx).dmTime6.Length < 6 Then
                     intMin = 0
@@ -363,8 +363,8 @@ Public Class clsGraphView
         Catch ex As Exception
             KSPWrite_Logging(G_MyLOGLevelNow, 2, "ERR:clsGraphView.DrawGraphDMDWatch:" & ex.Message)
         Finally
-            If penDM IsNot Nothing Then penDM.Dispose()
-            If penYS IsNot Nothing Then penYS.Dispose()
+            penDM.Dispose()
+            penYS.Dispose()
         End Try
 
     End Sub
