@@ -187,7 +187,7 @@ Partial Public Class FrmMain
             Loc_BeLinksReqPage = 1
         End If
         ' The page is capped at 9, so only the first 90 units are ever requested.
-        If Loc_BeLinksReqPage > 9 Then
+        If Loc_BeLinksReqPage > C_REQPAGEMAX Then
             Loc_BeLinksReqPage = 1
         End If
         blnSend = 0
@@ -702,7 +702,7 @@ Partial Public Class FrmMain
 
             DoTCPClose()
             ' This schedules a reopen after 30 system events (see txtEventSystem_TextChanged).
-            Loc_TCPOPEN_REQUESTFlag = 30
+            Loc_TCPOPEN_REQUESTFlag = C_TCPOPENREQ_CNT
 
         End Try
 
@@ -730,7 +730,7 @@ Partial Public Class FrmMain
             KSPWrite_Logging(G_MyLOGLevelNow, 2, "ERR:frmMain.DoSendTCP:" & ex.Message)
 
             DoTCPClose()
-            Loc_TCPOPEN_REQUESTFlag = 30
+            Loc_TCPOPEN_REQUESTFlag = C_TCPOPENREQ_CNT
 
             DoSendTCP = -1
         End Try

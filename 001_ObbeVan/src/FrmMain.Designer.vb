@@ -589,7 +589,7 @@ Partial Class FrmMain
         Me.pnlPicture.Controls.Add(Me.picBack)
         Me.pnlPicture.Location = New System.Drawing.Point(-1, -3)
         Me.pnlPicture.Name = "pnlPicture"
-        Me.pnlPicture.Size = New System.Drawing.Size(1008, C_BACKPIC_Y)
+        Me.pnlPicture.Size = New System.Drawing.Size(C_BACKPIC_X, C_BACKPIC_Y)
         Me.pnlPicture.TabIndex = 55
         '
         'pnlPilot
@@ -1155,7 +1155,7 @@ Partial Class FrmMain
         Me.picBack.InitialImage = Nothing
         Me.picBack.Location = New System.Drawing.Point(0, 1)
         Me.picBack.Name = "picBack"
-        Me.picBack.Size = New System.Drawing.Size(1008, C_BACKPIC_Y)
+        Me.picBack.Size = New System.Drawing.Size(C_BACKPIC_X, C_BACKPIC_Y)
         Me.picBack.SizeMode = System.Windows.Forms.PictureBoxSizeMode.StretchImage
         Me.picBack.TabIndex = 55
         Me.picBack.TabStop = False

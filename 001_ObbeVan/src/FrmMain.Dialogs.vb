@@ -298,7 +298,7 @@ Partial Public Class FrmMain
         RetMsg = "0000"
         ' Only 1 to 3 (caution, warning, limit) count as a master-controller alarm. 0 and any
         ' other value leave the blink level and the status text unchanged.
-        If intFlagAlarm >= 1 And intFlagAlarm <= 3 Then
+        If intFlagAlarm >= C_KEIHOU_CHUUI And intFlagAlarm <= C_KEIHOU_GENKAI Then
             If G_Debug1 > 0 Then
                 MsgBox("親機からのアラーム発生", MsgBoxStyle.OkOnly, "DoAlarmMailProc")
             End If

@@ -716,7 +716,7 @@ Partial Public Class FrmMain
 
         '警報表示
         Select Case Loc_BlinkSelect
-            Case 1
+            Case C_KEIHOU_CHUUI
                 '過電流Ｃの表示
                 If (lblAlm1.BackColor = Loc_ALARMCOL_BACKNORMAL) Then
                     lblAlm1.ForeColor = Loc_ALARMCOL_FOREALARM_C
@@ -734,7 +734,7 @@ Partial Public Class FrmMain
 
                 lblAlm1.Refresh()
 
-            Case 2
+            Case C_KEIHOU_KEIKAI
                 'デマンド超過Ｋの表示
                 If (lblAlm2.BackColor = Loc_ALARMCOL_BACKNORMAL) Then
                     lblAlm2.ForeColor = Loc_ALARMCOL_FOREALARM_K
@@ -755,7 +755,7 @@ Partial Public Class FrmMain
                 lblAlm1.BackColor = Loc_ALARMCOL_BACKNORMAL
                 lblAlm2.Refresh()
 
-            Case 3
+            Case C_KEIHOU_GENKAI
                 '警報Ｇの表示
                 If (lblAlm3.BackColor = Loc_ALARMCOL_BACKNORMAL) Then
                     lblAlm3.ForeColor = Loc_ALARMCOL_FOREALARM_G
@@ -802,19 +802,19 @@ Partial Public Class FrmMain
     Private Sub DoBlinkDemandValonAlarm(ByVal intALARM As Integer)
 
         Select Case intALARM
-            Case 1
+            Case C_KEIHOU_CHUUI
                 If (lblDMDVal.BackColor = Loc_DEMANDVAL_BACKNORMAL) Then
                     lblDMDVal.ForeColor = Loc_DEMANDVAL_FOREALARM_C
                     lblDMDVal.BackColor = Loc_DEMANDVAL_BACKALARM_C
                 End If
 
-            Case 2
+            Case C_KEIHOU_KEIKAI
                 If (lblDMDVal.BackColor = Loc_DEMANDVAL_BACKNORMAL) Then
                     lblDMDVal.ForeColor = Loc_DEMANDVAL_FOREALARM_K
                     lblDMDVal.BackColor = Loc_DEMANDVAL_BACKALARM_K
                 End If
 
-            Case 3
+            Case C_KEIHOU_GENKAI
                 If (lblDMDVal.BackColor = Loc_DEMANDVAL_BACKNORMAL) Then
                     lblDMDVal.ForeColor = Loc_DEMANDVAL_FOREALARM_G
                     lblDMDVal.BackColor = Loc_DEMANDVAL_BACKALARM_G
@@ -842,14 +842,14 @@ Partial Public Class FrmMain
         If (Loc_PILOT_Receiving <> 0) Then
             ' Each flag is reset to 0 here, so one burst of activity lights the pilot once.
             Loc_PILOT_Receiving = 0
-            Loc_PILOT_RCV_BLINKCNT = 1
+            Loc_PILOT_RCV_BLINKCNT = C_PILOT_SNDRCV_DEFCNT
         End If
         If (Loc_PILOT_SND_BLINKCNT > 0) Then
             Loc_PILOT_SND_BLINKCNT = Loc_PILOT_SND_BLINKCNT - 1
         End If
         If (Loc_PILOT_Sending <> 0) Then
             Loc_PILOT_Sending = 0
-            Loc_PILOT_SND_BLINKCNT = 1
+            Loc_PILOT_SND_BLINKCNT = C_PILOT_SNDRCV_DEFCNT
         End If
 
         ' A serial open error forces both pilots to white, whatever the activity counts are.
@@ -885,7 +885,7 @@ Partial Public Class FrmMain
         Loc_BeLinksSendTimerCNT = Loc_BeLinksSendTimerCNT + 1
         ' While requests wait in the queue, a send event is raised every 100 ms tick. With an
         ' empty queue one is still raised every 30th tick, about every 3 s.
-        If (Loc_BeLinksSendTimerCNT >= 30) Then
+        If (Loc_BeLinksSendTimerCNT >= C_TMRBeLinksSEND_RTNCNT) Then
             Loc_BeLinksSendTimerCNT = 0
         Else
             If (DoRetQueueCntBeLinksCMDREQ() < 1) Then

@@ -86,7 +86,7 @@ Partial Public Class FrmMain
     Private Loc_SystemAutoUpdateCnt As Integer = 0
     Private Loc_BeLinksSendCycleCnt As Integer = 0
     Private Loc_BeLinksReqPage As Integer = 1   '(teiHENSU no KAISHI PAGE)
-    Private Loc_BeLinksReqPageMax As Integer = 9   '(WORK)
+    Private Loc_BeLinksReqPageMax As Integer = C_REQPAGEMAX   '(WORK)
     Private Loc_SystemAutoConDisConCnt As Integer = 0
     Private Loc_BeLinksSendTimerCNT As Integer = 0
     Private Loc_TCPOPEN_REQUESTFlag As Integer = 0

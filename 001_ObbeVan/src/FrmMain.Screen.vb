@@ -201,7 +201,7 @@ Partial Public Class FrmMain
         X = -20
 
         'panelは画面の最大にする。
-        pnlMain.Width = 1008
+        pnlMain.Width = C_BACKPIC_X
         pnlMain.Height = C_BACKPIC_Y
 
         '画面の高さに合わせて、メニュー項目も自動で1段、２段に
@@ -475,17 +475,17 @@ Partial Public Class FrmMain
         ElseIf strALM = "A1" Then
 
             'ALARM1設定 
-            Loc_BlinkSelect = 1
+            Loc_BlinkSelect = C_KEIHOU_CHUUI
 
         ElseIf strALM = "A2" Then
 
             'ALARM2設定 
-            Loc_BlinkSelect = 2
+            Loc_BlinkSelect = C_KEIHOU_KEIKAI
 
         ElseIf strALM = "A3" Then
 
             'ALARM3設定 
-            Loc_BlinkSelect = 3
+            Loc_BlinkSelect = C_KEIHOU_GENKAI
 
         ElseIf strALM = "E1" Then
 
@@ -509,13 +509,13 @@ Partial Public Class FrmMain
         ' Every branch below assigns Loc_BlinkSelect, so on leaving this method it depends only on
         ' strALF. Any value other than "1", "2" or "3" sets it to 0.
         If strALF = "1" Then
-            Loc_BlinkSelect = 1
+            Loc_BlinkSelect = C_KEIHOU_CHUUI
 
         ElseIf strALF = "2" Then
-            Loc_BlinkSelect = 2
+            Loc_BlinkSelect = C_KEIHOU_KEIKAI
 
         ElseIf strALF = "3" Then
-            Loc_BlinkSelect = 3
+            Loc_BlinkSelect = C_KEIHOU_GENKAI
         Else
             Loc_BlinkSelect = 0
 
