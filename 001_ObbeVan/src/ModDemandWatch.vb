@@ -1,10 +1,6 @@
 Module ModDemandWatch
     Public G_MyIcon As Icon
 
-    ''' <summary>
-    ''' G_KOKI_ExistFlag and G_ONDOKOKI_ExistFlag are declared with the literal 89 rather than this
-    ''' constant, so change all three together.
-    ''' </summary>
     Public Const GC_NumKOKIMax As Integer = 89
     Public G_UseDemand4Check As Integer = 0 '要件定義(8 2014/05/29)
     Public G_AutoConnect As Integer = 0 '要件定義(8 2014/05/29)
@@ -17,8 +13,8 @@ Module ModDemandWatch
     ''' </summary>
     Public G_RIKIRITU As Integer = 92 '%描画用(=%)
     Public G_PowerRate As Double = 0.92 '還算用(=小数点)
-    Public G_KOKI_ExistFlag(89) As Integer
-    Public G_ONDOKOKI_ExistFlag(89) As Integer
+    Public G_KOKI_ExistFlag(GC_NumKOKIMax) As Integer
+    Public G_ONDOKOKI_ExistFlag(GC_NumKOKIMax) As Integer
     Public G_LastDayAutoRecv As Integer = 1
     Public G_LastDayAutoHOUR As Integer = 0
     Public G_LastDayAutoMINU As Integer = 15
@@ -30,7 +26,7 @@ Module ModDemandWatch
     Public G_AutoConnectHOUR As Integer = 0
     Public G_AutoConnectMINU As Integer = 0
 
-    Public G_Graph1Scale As Integer = 150
+    Public G_Graph1Scale As Integer = GC_GRAPH_MEMORISCALE_DEF
     Public Const GC_GRAPH_MEMORISCALE_DEF As Integer = 150
     Public Const GC_GRAPH_MEMORISCALE_MIN As Integer = 50
     Public Const GC_GRAPH_MEMORISCALE_MAX As Integer = 500
@@ -45,7 +41,7 @@ Module ModDemandWatch
     ''' <summary>
     ''' Bound 8 gives slots 0 to 8. Only 1 to GC_SENDTO_MAX are filled, and slot 0 is never used.
     ''' </summary>
-    Public G_SendTo(8) As String
+    Public G_SendTo(GC_SENDTO_MAX) As String
     Public Const GC_SENDTO_MAX As Integer = 8
     Public Const GC_MAILINF_INIFILE As String = "MAILINF.INI"
     Public Const GC_ALMOPTION_INIFILE As String = "ALARMOPTION.INI"

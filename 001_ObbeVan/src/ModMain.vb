@@ -10,7 +10,7 @@ Imports System.Windows.Forms
 Module ModMain
 
     Public G_MyMode As Integer = 0
-    Public G_MaxLine_Listbox As Integer = 1000
+    Public G_MaxLine_Listbox As Integer = GC_MAXLINE_LISTBOX
     Public G_WinMaximizeFlag As Integer = 0
     Public G_CommScreenView As Integer = 0
     Public G_DispKOKISts As Integer = 0
@@ -32,7 +32,7 @@ Module ModMain
     Public G_SimulationMode As Integer = 0
 
     Public G_MYSCREENTYPE As Integer = 1
-    Public G_FileCodeType As String = "shift-jis"
+    Public G_FileCodeType As String = GC_FILE_ENCODETYPE_SJIS
 
     Public Const GC_MAXLINE_LISTBOX = 1000
     Public Const GC_MAX_QUEUE = 1024

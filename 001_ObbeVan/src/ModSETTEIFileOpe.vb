@@ -28,9 +28,9 @@ Imports System.IO.Ports
 Module ModSETTEIFile
     Public Const GC_PROTOCOL_INIFILE As String = "PROTOCOL.INI"
 
-    Public G_JUNJO_ORDER(89) As Integer
-    Public G_KUUCHOUKI_CTL(89) As Integer
-    Public G_KEIHOU_ONOF(89) As Integer
+    Public G_JUNJO_ORDER(GC_NumKOKIMax) As Integer
+    Public G_KUUCHOUKI_CTL(GC_NumKOKIMax) As Integer
+    Public G_KEIHOU_ONOF(GC_NumKOKIMax) As Integer
     Public G_KEIHOU_RATE(3) As Integer
     Public G_YOUBI_EXE(6) As Integer
     Public G_YOUBI_START() As Integer = {900, 900, 900, 900, 900, 900, 900}

@@ -197,7 +197,7 @@ Public Class clsGraphView
     Private PicMarginR As Integer = 60
     Private StrLeft As Integer = 5
     Private StrBotom As Integer = 5
-    Private MemoriScale As Integer = 150
+    Private MemoriScale As Integer = GC_GRAPH_MEMORISCALE_DEF
     Private GSizeX As Integer = 0
     Private GSizeY As Integer = 0
     Private MeMoriSizeX As Integer = 0
