@@ -14,9 +14,7 @@ Public Class FrmBaseInfSet2
     Private Sub DoInitScreen()
         Dim locComPort As String = ""
         Dim Ix As Integer = 1
-        ' This local String hides the Integer field of the same name, so the field keeps its value
-        ' here.
-        Dim Loc_Baud As String
+        Dim sBaud As String
         Dim myStringArray As String()
         Dim myPort As String
         Dim ix1 As Integer
@@ -54,11 +52,11 @@ Public Class FrmBaseInfSet2
         ListBox2.Items.Add("115200")
 
         '/// 保存されていたボーレートを選択する
-        Loc_Baud = G_RS232CBaudRate.ToString
+        sBaud = G_RS232CBaudRate.ToString
         ' The bound 5 assumes exactly the six rates added above. Change it together with that
         ' list.
         For ix1 = 0 To 5
-            If Loc_Baud = ListBox2.Items(ix1).ToString Then
+            If sBaud = ListBox2.Items(ix1).ToString Then
                 ListBox2.SelectedIndex = ix1
             End If
         Next

@@ -42,16 +42,16 @@ Partial Public Class FrmMain
                     Dim work1 As String
                     Dim work2 As String
                     pnt = 1
-                    work1 = KspGetField(pnt, strAnsw)
-                    work2 = KspGetField(pnt, strAnsw)
+                    work1 = KSPGetField(pnt, strAnsw)
+                    work2 = KSPGetField(pnt, strAnsw)
                     G_DMDisp.DmVal = Val(work2)
                     G_DMDisp.dmDate = KSPToday3()
                     G_DMDisp.dmTime = KSPTime2()
 
                     ' The "0" format rounds to a whole number, e.g. a field of "12.6" shows as
                     ' "13_Min". Non-numeric text gives Val 0, which shows as "0_Min".
-                    G_DMDisp.TimZan = Val(KspGetField(pnt, strAnsw)).ToString("0") & "_Min"
-                    G_DMDisp.YsVal = Val(KspGetField(pnt, strAnsw))
+                    G_DMDisp.TimZan = Val(KSPGetField(pnt, strAnsw)).ToString("0") & "_Min"
+                    G_DMDisp.YsVal = Val(KSPGetField(pnt, strAnsw))
 
                     'mailチェック
                     DoAlarmMailProc(KikiNO, G_DMDisp.DmVal, 0)
@@ -112,15 +112,15 @@ Partial Public Class FrmMain
         If RcvFlag = 1 Or KikiNO > 0 Then
             Try
 
-                Dim dblVOLTAGE As Double
-                Dim dblVOLAMPEAR2 As Double
+                Dim dblVDM As Double
+                Dim dblVYS As Double
 
                 ' Raw values are in tenths, e.g. "1234" becomes 123.4.
-                dblVOLTAGE = Val(G_DMWatch.strVDM) / 10
-                dblVOLAMPEAR2 = Val(G_DMWatch.strVYS) / 10
+                dblVDM = Val(G_DMWatch.strVDM) / 10
+                dblVYS = Val(G_DMWatch.strVYS) / 10
                 If G_Debug2 > 0 Then
-                    lblDispDebug1.Text = dblVOLTAGE.ToString("0.0")
-                    lblDispDebug2.Text = dblVOLAMPEAR2.ToString("0.0")
+                    lblDispDebug1.Text = dblVDM.ToString("0.0")
+                    lblDispDebug2.Text = dblVYS.ToString("0.0")
                     Dim dblw1 As Double
                     Dim dblw2 As Double
 
@@ -130,7 +130,7 @@ Partial Public Class FrmMain
                     lblDispDebug3.Text = dblw1.ToString("0.0")
                     lblDispDebug4.Text = dblw2.ToString("0.0")
                 End If
-                DoAlarmMailProc(KikiNO, dblVOLTAGE, dblVOLAMPEAR2)
+                DoAlarmMailProc(KikiNO, dblVDM, dblVYS)
             Catch ex As Exception
                 KSPWrite_Logging(G_MyLOGLevelNow, 2, "ERR:FrmMain.txtEventBeLinksRCV_TextChanged(2):" & ex.Message)
             End Try

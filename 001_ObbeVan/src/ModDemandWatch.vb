@@ -145,7 +145,7 @@ Module ModDemandWatch
         w_Openfiledialog1.CheckFileExists = True
         w_Openfiledialog1.CheckPathExists = True
 
-        Call KSpSetCurrentDir(w_CurDir)
+        Call KSPSetCurrentDir(w_CurDir)
         ' Returns the full path, or an empty string on cancel.
         If w_Openfiledialog1.ShowDialog() = DialogResult.OK Then
             w_Ret = w_Openfiledialog1.FileName
@@ -178,7 +178,7 @@ Module ModDemandWatch
         Else
             w_Ret = ""
         End If
-        Call KSpSetCurrentDir(w_CurDir)
+        Call KSPSetCurrentDir(w_CurDir)
         Return w_Ret
 
     End Function

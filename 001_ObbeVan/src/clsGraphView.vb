@@ -114,26 +114,25 @@ Public Class clsGraphProgressView
             ' This is half the label width, used to centre a label. It is measured on "注意", and
             ' all three labels are two characters.
             intBarreSize = Convert.ToInt32(sizeBARRE.Width / 2)
-            Dim gamenpos_chuui As Integer = (X2 - X1) \ 2 - intBarreSize
-            Dim gamenpos_keikai As Integer = 0
+            Dim gamenpos_keikai As Integer = (X2 - X1) \ 2 - intBarreSize
+            Dim gamenpos_chuui As Integer = 0
             Dim gamenpos_genkai As Integer = X2 - Convert.ToInt32(sizeBARRE.Width)
             intVal2 = DoConvValue4Graph(Loc_dblCHUUI)
             e.Graphics.DrawLine(penAlarm, X1, intVal2, X2, intVal2)
             ' The three labels go left, centre and right, so they do not overlap when the lines
             ' are close. Each is placed MARGIN pixels below its line.
-            e.Graphics.DrawString("注意", Fnt, brushAlarm, gamenpos_keikai, intVal2 + MARGIN)
+            e.Graphics.DrawString("注意", Fnt, brushAlarm, gamenpos_chuui, intVal2 + MARGIN)
 
             intVal2 = DoConvValue4Graph(Loc_dblKEIKAI)
             e.Graphics.DrawLine(penAlarm, X1, intVal2, X2, intVal2)
-            e.Graphics.DrawString("警戒", Fnt, brushAlarm, gamenpos_chuui, intVal2 + MARGIN)
+            e.Graphics.DrawString("警戒", Fnt, brushAlarm, gamenpos_keikai, intVal2 + MARGIN)
 
             intVal2 = DoConvValue4Graph(Loc_dblGENKAI)
             e.Graphics.DrawLine(penAlarm, X1, intVal2, X2, intVal2)
             e.Graphics.DrawString("限界", Fnt, brushAlarm, gamenpos_genkai, intVal2 + MARGIN)
             '<色帯>
 
-            Dim str3 As String = Loc_dblDMDMax.ToString
-            e.Graphics.DrawString(str3, Fnt, brushAlarm, gamenpos_keikai, MARGIN)
+            e.Graphics.DrawString(Loc_dblDMDMax.ToString, Fnt, brushAlarm, gamenpos_chuui, MARGIN)
 
         Catch ex As Exception
             KSPWrite_Logging(G_MyLOGLevelNow, 2, "ERR:clsGraphView.DrawGraphDMDWatch:" & ex.Message)

@@ -65,7 +65,7 @@ Module ModFileSelect
         OpenDialog1.CheckFileExists = True
         OpenDialog1.CheckPathExists = True
 
-        KSpSetCurrentDir(sSavedDir)
+        KSPSetCurrentDir(sSavedDir)
 
         If OpenDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
             LocRet = OpenDialog1.FileName
@@ -104,7 +104,7 @@ Module ModFileSelect
         Else
             LocRet = ""
         End If
-        KSpSetCurrentDir(sSavedDir)
+        KSPSetCurrentDir(sSavedDir)
 
         Return LocRet
     End Function

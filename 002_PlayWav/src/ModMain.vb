@@ -13,7 +13,7 @@ Module ModMain
 
     Public Sub Main()
         Dim intRet As Integer
-        Dim LocCmdMax As Integer = GC_MaxCmdCnt
+        Dim intPlaySec As Integer = GC_MaxCmdCnt
         Dim intCmdCnt As Integer
 
         ' A negative result ends the program before any argument is read.
@@ -33,10 +33,10 @@ Module ModMain
                 If KSPFileIsExist(sFileName) <> 0 Then End
                 ' The second argument is the play time in seconds; Val gives 0 for text that is
                 ' not a number. Without it the time is GC_MaxCmdCnt seconds.
-                If intCmdCnt > 1 Then LocCmdMax = Convert.ToInt32(Val(G_Cmd(2)))
+                If intCmdCnt > 1 Then intPlaySec = Convert.ToInt32(Val(G_Cmd(2)))
                 If sFileName.Length > 1 Then
                     PlaySound(sFileName)
-                    DoSleepNSec(LocCmdMax)
+                    DoSleepNSec(intPlaySec)
                     StopSound()
                 End If
             End If
