@@ -76,8 +76,8 @@ Public Class FrmBaseInfSet1
         ' Only the first dropped path is used, and it is taken only if File.Exists accepts it.
         ' Folders and missing files leave the box unchanged.
         sData = DirectCast(e.Data.GetData(DataFormats.FileDrop, False), String())
-        If System.IO.File.Exists(sData(0).ToString) Then
-            txtCHUUI.Text = sData(0).ToString
+        If System.IO.File.Exists(sData(0)) Then
+            txtCHUUI.Text = sData(0)
         End If
 
     End Sub
@@ -98,8 +98,8 @@ Public Class FrmBaseInfSet1
         Dim sData() As String
 
         sData = DirectCast(e.Data.GetData(DataFormats.FileDrop, False), String())
-        If System.IO.File.Exists(sData(0).ToString) Then
-            txtKEIKAI.Text = sData(0).ToString
+        If System.IO.File.Exists(sData(0)) Then
+            txtKEIKAI.Text = sData(0)
         End If
 
     End Sub
@@ -119,8 +119,8 @@ Public Class FrmBaseInfSet1
         Dim sData() As String
 
         sData = DirectCast(e.Data.GetData(DataFormats.FileDrop, False), String())
-        If System.IO.File.Exists(sData(0).ToString) Then
-            txtGENKAI.Text = sData(0).ToString
+        If System.IO.File.Exists(sData(0)) Then
+            txtGENKAI.Text = sData(0)
         End If
 
     End Sub
@@ -316,12 +316,7 @@ Public Class FrmBaseInfSet1
         ' The working directory is saved here and restored after the dialog, so it is the same
         ' afterwards whatever the dialog changed.
         CurPath = IO.Directory.GetCurrentDirectory
-        Dim sPath, sTitle, sFileExt, sFilter As String
-        sPath = KSPMyAppDir()
-        sTitle = ""
-        sFileExt = C_FILEEXT
-        sFilter = C_FILTER
-        DoOpenDialogFile = DoShowOpenDialog(sPath, sTitle, sFileExt, sFilter)
+        DoOpenDialogFile = DoShowOpenDialog(KSPMyAppDir(), "", C_FILEEXT, C_FILTER)
         System.Environment.CurrentDirectory = CurPath
         ' An empty result means nothing was chosen, and "" is returned.
         If DoOpenDialogFile.Length < 1 Then

@@ -240,9 +240,7 @@ Partial Public Class FrmMain
         txtEventBeLinksSND.Text = ""
     End Sub
     Private Sub DoSendCMD_EcoPowerMeter()
-        Dim loc_cmd As String
-        loc_cmd = DoMEWTOCOL_MakeCMD_RD(G_GOUKINo, G_EcoPowerMeter_StartReg, G_EcoPowerMeter_RegLen)
-        DoSendBeOneCommand(loc_cmd)
+        DoSendBeOneCommand(DoMEWTOCOL_MakeCMD_RD(G_GOUKINo, G_EcoPowerMeter_StartReg, G_EcoPowerMeter_RegLen))
     End Sub
 
     ''' <summary>
@@ -768,7 +766,6 @@ Partial Public Class FrmMain
 
     Private Function DoRetDispWords(ByVal strW As String) As String
 
-        Dim strRet As String
         Dim I As Integer
         Dim intA As Integer
         Dim strWK As String
@@ -786,8 +783,7 @@ Partial Public Class FrmMain
             End If
         Next
 
-        strRet = strWK
-        DoRetDispWords = strRet
+        DoRetDispWords = strWK
     End Function
     Public Sub DoDispSendRecvText(ByVal sMsg1 As String)
         Dim bytNUM As Integer

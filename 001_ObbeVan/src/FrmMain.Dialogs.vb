@@ -129,8 +129,7 @@ Partial Public Class FrmMain
         ' close button is enabled.
         If G_IF_SUBFORMRESULT Then
             G_IF_SUBFORMRESULT = 0
-            Dim blnOpen As Boolean = IsOpen()
-            If blnOpen Then
+            If IsOpen() Then
                 If BtnRSClose.Enabled Then
                     Call BtnRSClose_Click(BtnRSClose, EventArgs.Empty)
                 End If
@@ -148,8 +147,7 @@ Partial Public Class FrmMain
         ' close button's handler.
         If G_IF_SUBFORMRESULT Then
             G_IF_SUBFORMRESULT = 0
-            Dim blnOpen As Boolean = IsOpen()
-            If blnOpen Then
+            If IsOpen() Then
                 If BtnRSClose.Enabled Then
                     Call BtnRSClose_Click(BtnRSClose, EventArgs.Empty)
                 End If
@@ -291,7 +289,6 @@ Partial Public Class FrmMain
 
 #Region "警報、メール処理"
     Private Sub DoAlarmMailProc(ByVal intFlagAlarm As Integer, ByVal dblVDM As Double, ByVal dblVYS As Double)
-        Dim intBuf As Integer
         Dim intFPC As Integer
         Dim RetVal As Integer
         Dim RetMsg As String
@@ -324,12 +321,8 @@ Partial Public Class FrmMain
             If G_PCALARMMAILONOFF <> 0 Then
                 '親機情報が一定回数読みに行っても応答がない場合
                 intFPC = G_AlarmCheck.DoAlarmCheck_SetAndCheckVal(dblVDM, dblVYS)
-                intBuf = G_AlarmCheck.DoAlarmCheck_RetAlarmFlag()
-                RetVal = intBuf - 1000
+                RetVal = G_AlarmCheck.DoAlarmCheck_RetAlarmFlag() - 1000
                 If RetVal <= 0 Then RetVal = 0
-                If intFPC > 0 Then
-                    Dim intFlagPC As Integer = RetVal
-                End If
                 ' This overwrites the blink level set from the master controller above, so the PC
                 ' check result is what blinks whenever this block runs.
                 Loc_BlinkSelect = intFPC

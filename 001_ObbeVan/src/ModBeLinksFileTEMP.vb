@@ -433,12 +433,10 @@ Module ModBeLinksFileTEMP
 
         '##########################################################################
         Dim dVal As Double
-        Dim intLen As Integer
 
         DoConvert2Temp = ""
 
-        intLen = sNAMATEMP.Length
-        If intLen <> 4 Then
+        If sNAMATEMP.Length <> 4 Then
             Return DoConvert2Temp
         End If
 
@@ -484,9 +482,7 @@ Module ModBeLinksFileTEMP
         ' and the finish path.
         sCurrentPath = IO.Directory.GetCurrentDirectory()
 
-        Dim sDefaultDir As String = KSPMyAppDir()
-
-        Dim sFullName As String = DoShowSaveDialog(sDefaultDir, sDefaultName, C_FILEEXT, C_FILTER)
+        Dim sFullName As String = DoShowSaveDialog(KSPMyAppDir(), sDefaultName, C_FILEEXT, C_FILTER)
 
         If sFullName.Length < 1 Then
             'ファイルの指定ができていない
@@ -596,8 +592,7 @@ Module ModBeLinksFileTEMP
             oWriter.Close()
 
         Catch ex As Exception
-            Dim sMsg As String = ex.Message
-            KSPWrite_Logging(G_MyLOGLevelNow, 2, "ERR:ModCSVOut.DoSaveCSVFile_Sub:" & sMsg)
+            KSPWrite_Logging(G_MyLOGLevelNow, 2, "ERR:ModCSVOut.DoSaveCSVFile_Sub:" & ex.Message)
             intRtn = -1
 
             If intLineCount > 0 Then

@@ -157,7 +157,7 @@ Public Class clsGraphProgressView
     Private Function DoConvValue4Graph(ByVal dblVal As Double) As Integer
         Dim ret As Integer = 0
         Dim num As Double = 0.0#
-        num = CDbl(dblVal / Loc_dblDMDMax * PicHeight)
+        num = dblVal / Loc_dblDMDMax * PicHeight
         If (num < 1.0#) Then
             num = 0.0#
         ElseIf (num < 3.0#) Then
