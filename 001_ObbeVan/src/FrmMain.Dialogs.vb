@@ -16,70 +16,70 @@ Partial Public Class FrmMain
     ''' ShowDialog returns, since only then are the globals the dialog changed final.
     ''' </summary>
     Private Sub subDispMasterCH()
-        Dim frmDemRead = New FrmMasChannel
-        frmDemRead.ShowDialog()
-        frmDemRead.Dispose()
+        Dim frmSub = New FrmMasChannel
+        frmSub.ShowDialog()
+        frmSub.Dispose()
     End Sub
 
     Private Sub subMultiGRPInf()
-        Dim frmDemRead = New FrmSetMultiGRPInf
-        frmDemRead.ShowDialog()
-        frmDemRead.Dispose()
+        Dim frmSub = New FrmSetMultiGRPInf
+        frmSub.ShowDialog()
+        frmSub.Dispose()
     End Sub
     Private Sub subCommBaseInf()
-        Dim frmDemRead = New FrmGetDataParaSet
-        frmDemRead.ShowDialog()
-        frmDemRead.Dispose()
+        Dim frmSub = New FrmGetDataParaSet
+        frmSub.ShowDialog()
+        frmSub.Dispose()
     End Sub
 
     Private Sub subAnalyzeEcoData()
-        Dim frmDemRead = New FrmAnalyzeEcoData
-        frmDemRead.ShowDialog()
-        frmDemRead.Dispose()
+        Dim frmSub = New FrmAnalyzeEcoData
+        frmSub.ShowDialog()
+        frmSub.Dispose()
     End Sub
 
     Private Sub subCHCompareGraph()
-        Dim frmDemRead = New FrmEcoGraph
-        frmDemRead.ShowDialog()
-        frmDemRead.Dispose()
+        Dim frmSub = New FrmEcoGraph
+        frmSub.ShowDialog()
+        frmSub.Dispose()
     End Sub
 
     Private Sub subDemandRead()
-        Dim frmDemRead = New FrmDemandRead
-        frmDemRead.ShowDialog()
-        frmDemRead.Dispose()
+        Dim frmSub = New FrmDemandRead
+        frmSub.ShowDialog()
+        frmSub.Dispose()
     End Sub
 
     Private Sub subEcoRead()
-        Dim frmDemRead = New FrmEcoRead
-        frmDemRead.ShowDialog()
-        frmDemRead.Dispose()
+        Dim frmSub = New FrmEcoRead
+        frmSub.ShowDialog()
+        frmSub.Dispose()
     End Sub
 
     Private Sub subTempRead()
-        Dim frmDemRead = New FrmTempRead
-        frmDemRead.ShowDialog()
-        frmDemRead.Dispose()
+        Dim frmSub = New FrmTempRead
+        frmSub.ShowDialog()
+        frmSub.Dispose()
     End Sub
     Private Sub subSendTestMail()
-        Dim frmDemRead = New FrmSendTestMail
-        frmDemRead.ShowDialog()
-        frmDemRead.Dispose()
+        Dim frmSub = New FrmSendTestMail
+        frmSub.ShowDialog()
+        frmSub.Dispose()
     End Sub
 
     Private Sub subKOKISet()
         Dim KokiSu2 As Integer = G_NumKOKI
-        Dim frmDemRead = New FrmBaseInfSet1
-        frmDemRead.ShowDialog()
-        frmDemRead.Dispose()
+        Dim frmSub = New FrmBaseInfSet1
+        frmSub.ShowDialog()
+        frmSub.Dispose()
 
         DoDispTitle()
     End Sub
 
     Private Sub subCOMMPORTSet2()
-        Dim frmDemRead = New FrmBaseInfSet2
-        frmDemRead.ShowDialog()
-        frmDemRead.Dispose()
+        Dim frmSub = New FrmBaseInfSet2
+        frmSub.ShowDialog()
+        frmSub.Dispose()
         G_IF_SUBFORMRESULT = 0
         ' This runs only for serial connections. If the close button is showing, it is clicked so
         ' its handler runs the normal disconnect. If it is hidden, DoCloseProc is called directly.
@@ -97,18 +97,18 @@ Partial Public Class FrmMain
     Private Sub subBaseInfSet()
         'システム基本情報設定
         Dim dblDemand As Double = G_DMDKEIYAKU
-        Dim frmDemRead = New FrmBaseInfSet1
-        frmDemRead.ShowDialog()
-        frmDemRead.Dispose()
+        Dim frmSub = New FrmBaseInfSet1
+        frmSub.ShowDialog()
+        frmSub.Dispose()
         If dblDemand <> G_DMDKEIYAKU Then
             DoDrawGraphProgress()
         End If
     End Sub
     Private Sub subCommSelect()
         '通信先選択
-        Dim frmDemRead = New FrmCommSelect
-        frmDemRead.ShowDialog()
-        frmDemRead.Dispose()
+        Dim frmSub = New FrmCommSelect
+        frmSub.ShowDialog()
+        frmSub.Dispose()
         ' The dialog changes only the globals, so the connection text boxes are reloaded from them
         ' here.
         txtRSComm.Text = G_ConnectRS232C_Port
@@ -118,9 +118,9 @@ Partial Public Class FrmMain
         DoDispTitle()
     End Sub
     Private Sub subLANSet()
-        Dim frmDemRead = New FrmLANSet
-        frmDemRead.ShowDialog()
-        frmDemRead.Dispose()
+        Dim frmSub = New FrmLANSet
+        frmSub.ShowDialog()
+        frmSub.Dispose()
         txtIPAdr.Text = DoMultiGRP_RetIP()
         txtPortNo.Text = DoMultiGRP_RetPORT().ToString
         DoDispTitle()
@@ -137,9 +137,9 @@ Partial Public Class FrmMain
         End If
     End Sub
     Private Sub subCOMMPORTSet()
-        Dim frmDemRead = New FrmBaseInfSet2
-        frmDemRead.ShowDialog()
-        frmDemRead.Dispose()
+        Dim frmSub = New FrmBaseInfSet2
+        frmSub.ShowDialog()
+        frmSub.Dispose()
         txtRSComm.Text = G_ConnectRS232C_Port
         txtBaudRate.Text = G_RS232CBaudRate.ToString
         DoDispTitle()
@@ -156,134 +156,134 @@ Partial Public Class FrmMain
     End Sub
 
     Private Sub subSENDTO()
-        Dim frmDemRead = New FrmSENDTO
-        frmDemRead.ShowDialog()
-        frmDemRead.Dispose()
+        Dim frmSub = New FrmSENDTO
+        frmSub.ShowDialog()
+        frmSub.Dispose()
     End Sub
     Private Sub subMailBaseInfSet()
-        Dim frmDemRead = New FrmMailBaseInfSet
-        frmDemRead.ShowDialog()
-        frmDemRead.Dispose()
+        Dim frmSub = New FrmMailBaseInfSet
+        frmSub.ShowDialog()
+        frmSub.Dispose()
     End Sub
     Private Sub subTimeSet()
-        Dim frmDemRead = New FrmTimeSet
-        frmDemRead.ShowDialog()
-        frmDemRead.Dispose()
+        Dim frmSub = New FrmTimeSet
+        frmSub.ShowDialog()
+        frmSub.Dispose()
     End Sub
     Private Sub subAlarmOptionSet()
-        Dim frmDemRead = New FrmAlarmOptionSet
-        frmDemRead.ShowDialog()
-        frmDemRead.Dispose()
+        Dim frmSub = New FrmAlarmOptionSet
+        frmSub.ShowDialog()
+        frmSub.Dispose()
         ' The limits shown on the main screen are refreshed after the alarm option dialog closes.
         DoDispDemandAlarmLimit()
     End Sub
     Private Sub subJUNJOCtlSet()
-        Dim frmDemRead = New FrmJUNJOCONTROL
-        frmDemRead.ShowDialog()
-        frmDemRead.Dispose()
+        Dim frmSub = New FrmJUNJOCONTROL
+        frmSub.ShowDialog()
+        frmSub.Dispose()
     End Sub
 
     Private Sub subKISETUTAISet()
-        Dim frmDemRead = New FrmKISETUTAISet
-        frmDemRead.ShowDialog()
-        frmDemRead.Dispose()
+        Dim frmSub = New FrmKISETUTAISet
+        frmSub.ShowDialog()
+        frmSub.Dispose()
     End Sub
 
     Private Sub subKISETUBETUTimeSet()
-        Dim frmDemRead = New FrmKISETUBETUTimeSet
-        frmDemRead.ShowDialog()
-        frmDemRead.Dispose()
+        Dim frmSub = New FrmKISETUBETUTimeSet
+        frmSub.ShowDialog()
+        frmSub.Dispose()
     End Sub
 
     Private Sub subKISETUBETUTimeSetSimple()
-        Dim frmDemRead = New FrmKISETUBETUTimeSetSimple
-        frmDemRead.ShowDialog()
-        frmDemRead.Dispose()
+        Dim frmSub = New FrmKISETUBETUTimeSetSimple
+        frmSub.ShowDialog()
+        frmSub.Dispose()
     End Sub
 
     Private Sub subKISETUBETUControlSet()
-        Dim frmDemRead = New FrmKISETUBETUControl
-        frmDemRead.ShowDialog()
-        frmDemRead.Dispose()
+        Dim frmSub = New FrmKISETUBETUControl
+        frmSub.ShowDialog()
+        frmSub.Dispose()
     End Sub
 
     Private Sub subKISETUBETUControlSetSimple()
-        Dim frmDemRead = New FrmKISETUBETUControlSimple
-        frmDemRead.ShowDialog()
-        frmDemRead.Dispose()
+        Dim frmSub = New FrmKISETUBETUControlSimple
+        frmSub.ShowDialog()
+        frmSub.Dispose()
     End Sub
 
     Private Sub subKUUCHOUKICTLOnOfSet()
-        Dim frmDemRead = New FrmKUUCHOUKIONOF
-        frmDemRead.ShowDialog()
-        frmDemRead.Dispose()
+        Dim frmSub = New FrmKUUCHOUKIONOF
+        frmSub.ShowDialog()
+        frmSub.Dispose()
     End Sub
     Private Sub subKEIHOUCTLOnOfSet()
-        Dim frmDemRead = New FrmKEIHOUCTLOnOF
-        frmDemRead.ShowDialog()
-        frmDemRead.Dispose()
+        Dim frmSub = New FrmKEIHOUCTLOnOF
+        frmSub.ShowDialog()
+        frmSub.Dispose()
     End Sub
     Private Sub subKEIHOUCTLPercentSet()
-        Dim frmDemRead = New FrmKEIHOUControlPercent
-        frmDemRead.ShowDialog()
-        frmDemRead.Dispose()
+        Dim frmSub = New FrmKEIHOUControlPercent
+        frmSub.ShowDialog()
+        frmSub.Dispose()
     End Sub
     Private Sub subDispNAMADataDemand()
-        Dim frmDemRead = New FrmCalenderSelectDMD
-        frmDemRead.ShowDialog()
-        frmDemRead.Dispose()
+        Dim frmSub = New FrmCalenderSelectDMD
+        frmSub.ShowDialog()
+        frmSub.Dispose()
     End Sub
     Private Sub subDispNAMADataEco()
-        Dim frmDemRead = New FrmCalenderSelect
-        frmDemRead.ShowDialog()
-        frmDemRead.Dispose()
+        Dim frmSub = New FrmCalenderSelect
+        frmSub.ShowDialog()
+        frmSub.Dispose()
     End Sub
     Private Sub subDispNAMADataTemp()
-        Dim frmDemRead = New FrmCalenderSelectTEMP
-        frmDemRead.ShowDialog()
-        frmDemRead.Dispose()
+        Dim frmSub = New FrmCalenderSelectTEMP
+        frmSub.ShowDialog()
+        frmSub.Dispose()
     End Sub
     Private Sub subDispDMDALRireki()
         ' The four history menus share FrmRireki and differ only in this job number, so it must be
         ' set before the dialog opens.
         G_IF_RIREKIJobNo = GC_IF_RIREKI_JOB1
-        Dim frmDemRead = New FrmRireki
-        frmDemRead.ShowDialog()
-        frmDemRead.Dispose()
+        Dim frmSub = New FrmRireki
+        frmSub.ShowDialog()
+        frmSub.Dispose()
     End Sub
     Private Sub subDispCOMERRireki()
         G_IF_RIREKIJobNo = GC_IF_RIREKI_JOB2
-        Dim frmDemRead = New FrmRireki
-        frmDemRead.ShowDialog()
-        frmDemRead.Dispose()
+        Dim frmSub = New FrmRireki
+        frmSub.ShowDialog()
+        frmSub.Dispose()
     End Sub
     Private Sub subDispUPDRireki()
         G_IF_RIREKIJobNo = GC_IF_RIREKI_JOB3
-        Dim frmDemRead = New FrmRireki
-        frmDemRead.ShowDialog()
-        frmDemRead.Dispose()
+        Dim frmSub = New FrmRireki
+        frmSub.ShowDialog()
+        frmSub.Dispose()
     End Sub
     Private Sub subDispPWRRireki()
         G_IF_RIREKIJobNo = GC_IF_RIREKI_JOB4
-        Dim frmDemRead = New FrmRireki
-        frmDemRead.ShowDialog()
-        frmDemRead.Dispose()
+        Dim frmSub = New FrmRireki
+        frmSub.ShowDialog()
+        frmSub.Dispose()
 
     End Sub
     Private Sub subKOKISetChange()
-        Dim frmDemRead = New FrmKOKISet
-        frmDemRead.ShowDialog()
-        frmDemRead.Dispose()
+        Dim frmSub = New FrmKOKISet
+        frmSub.ShowDialog()
+        frmSub.Dispose()
     End Sub
     Private Sub subYOUBICTLEXESet()
-        Dim frmDemRead = New FrmYOUBICTLEXESET
-        frmDemRead.ShowDialog()
-        frmDemRead.Dispose()
+        Dim frmSub = New FrmYOUBICTLEXESET
+        frmSub.ShowDialog()
+        frmSub.Dispose()
     End Sub
     Private Sub subYOUBICTLDataSet()
-        Dim frmDemRead = New FrmYOUBICTLSET
-        frmDemRead.ShowDialog()
-        frmDemRead.Dispose()
+        Dim frmSub = New FrmYOUBICTLSET
+        frmSub.ShowDialog()
+        frmSub.Dispose()
     End Sub
 #End Region
 
