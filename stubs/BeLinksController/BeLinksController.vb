@@ -5,7 +5,7 @@
 ' It simulates the 30-minute demand period on its clock (PC clock + offset): the energy of the
 ' period grows with the load (±5 % wave over 5 minutes); demand = energy x 2, prediction = (energy
 ' + power x time left) x 2; the alarm level is the highest limit the prediction passes.
-' Frames and formats are those written at the top of 001_ObbeVan/src/ModBeLinksProtocol.vb:
+' Frames and formats are those written at the top of src/ObbeVan/ModBeLinksProtocol.vb:
 ' STX + NAME[,field...] + ETX, one reply frame (or more) per request. Each request and reply is
 ' printed on the console. Commands are added in DoAnswer (one Case per command name).
 Imports System.Net

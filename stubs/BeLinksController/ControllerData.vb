@@ -3,7 +3,7 @@
 ' monthly demand per channel and the four histories. They are computed for any past day from the
 ' date (the same day always gives the same data): AC units and channels run at their rated power
 ' on weekdays 8:00-18:00 and at 15 % otherwise, with a ±10 % spread; temperatures follow the time
-' of day. Formats: the top of 001_ObbeVan/src/ModBeLinksFileECO.vb (requests E101GL, GTMD, GTRK;
+' of day. Formats: the top of src/ObbeVan/ModBeLinksFileECO.vb (requests E101GL, GTMD, GTRK;
 ' replies FD,line ... FE,count, or FN,name when there is no data).
 Module ModControllerData
     Private ReadOnly Inv As Globalization.CultureInfo = Globalization.CultureInfo.InvariantCulture
