@@ -36,8 +36,8 @@ Partial Public Class FrmMain
             DoDispText(strAnsw)
             ' The prefix is 12 characters. A reply that is exactly "#ECOPWMETER#" with no fields
             ' falls through to DoAnalyzeCmd.
-            If strAnsw.Length > 12 Then
-                If strAnsw.Substring(0, 12) = "#ECOPWMETER#" Then
+            If strAnsw.Length > GC_ECOKEEPER_POWERMETER_HEADER_Length Then
+                If strAnsw.Substring(0, GC_ECOKEEPER_POWERMETER_HEADER_Length) = GC_ECOPWMETER_HEADER Then
                     Dim pnt As Integer
                     Dim work1 As String
                     Dim work2 As String

@@ -25,8 +25,8 @@ Module ModProtocolECOPOWERMETER
 
     Public G_PowerMeter_Select As Integer = 0
 
-    Public G_PowerMeter_StartAdr(4) As Integer
-    Public G_PowerMeter_DataLeng(4) As Integer
+    Public G_PowerMeter_StartAdr(GC_PWMETER_NUMADR) As Integer
+    Public G_PowerMeter_DataLeng(GC_PWMETER_NUMADR) As Integer
     Public G_PWMeter_NumAdr As Integer = 0
     Public G_PowrMeterSndPnt As Integer = 0
 
@@ -142,7 +142,7 @@ Module ModProtocolECOPOWERMETER
                         G_Protocol_MEWTOCOLSavDataCnt = 0
                         If iRetCode <> 0 Then Exit Select
 
-                        sDT = "#ECOPWMETER#," & Loc_EcoPowerMeterValue(1).ToString("0.0")
+                        sDT = GC_ECOPWMETER_HEADER & "," & Loc_EcoPowerMeterValue(1).ToString("0.0")
                         If Loc_EcoPowerMeterValueNum > 1 Then
                             For iLoop = 2 To Loc_EcoPowerMeterValueNum
                                 sDT = sDT & "," & Loc_EcoPowerMeterValue(iLoop).ToString("0.0")
