@@ -64,12 +64,8 @@ Partial Public Class FrmMain
     Private Loc_ALARMCOL_BACKNORMAL As Color = Color.FromArgb(40, 40, 40)
     Private Loc_ALARMCOL_BACKALARM As Color = Color.Yellow
     Private Loc_ALARMCOL_BACKALARM_GK As Color = Color.Yellow
-    ''' <summary>
-    ''' C_CONTROLPANEL_YS is used as an RGB component, so it must stay within 0 to 255 or FromArgb
-    ''' throws. At 120 this gives grey (120,120,120) here and dark yellow (120,120,0) below.
-    ''' </summary>
-    Private Loc_ALARM1COL_FORE As Color = Color.FromArgb(C_CONTROLPANEL_YS, C_CONTROLPANEL_YS, C_CONTROLPANEL_YS)
-    Private Loc_ALARM2COL_FORE As Color = Color.FromArgb(C_CONTROLPANEL_YS, C_CONTROLPANEL_YS, 0)
+    Private Loc_ALARM1COL_FORE As Color = Color.FromArgb(120, 120, 120)
+    Private Loc_ALARM2COL_FORE As Color = Color.FromArgb(120, 120, 0)
     Private Loc_ALARM3COL_FORE As Color = Color.FromArgb(160, 0, 0)
 
     Private Loc_CONNECTCOL_BACKNORMAL As Color = Color.LightGreen

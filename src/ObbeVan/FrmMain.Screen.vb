@@ -77,7 +77,7 @@ Partial Public Class FrmMain
 
         'パイロットパネルの設定
         lblPilotSND.ForeColor = Loc_PILOT_COLOR_SND_OF
-        lblPilotRCV.ForeColor = Loc_PILOT_COLOR_SND_OF
+        lblPilotRCV.ForeColor = Loc_PILOT_COLOR_RCV_OF
 
         'マルチＧＲＰライセンスありの場合
         If G_MultiGRP_Licence <> 0 Then
